@@ -1,0 +1,37 @@
+Public Class clsCommonMod
+
+    ''' <summary>
+    ''' Reverses EncryptFile, so it must use the same algorithm, key string and HEX encoding, or the
+    ''' target will not match the original file.
+    ''' </summary>
+    Public Shared Sub DecryptFile(ByVal SourceFilePath As String, ByVal TargetFilePath As String)
+        Dim crptin As Crypto.Algorithm
+        crptin = Crypto.Algorithm.Rijndael
+        Dim kkey As String
+        kkey = "FILE-ENCRYPTION-KEY-PLACEHOLDER"
+        ' Crypto is configured through members set on the type itself, so all three settings must
+        ' be in place before DecryptFile is called.
+        Crypto.EncryptionAlgorithm = crptin
+        Crypto.Key = kkey
+        Crypto.Encoding = Crypto.EncodingType.HEX
+        Crypto.DecryptFile(SourceFilePath, TargetFilePath)
+        Crypto.Clear()
+    End Sub
+
+    ''' <summary>
+    ''' Writes the source to the target using Rijndael with HEX encoding; DecryptFile can undo this
+    ''' only because it sets identical values.
+    ''' </summary>
+    Public Shared Sub EncryptFile(ByVal SourceFilePath As String, ByVal TargetFilePath As String)
+        Dim crptin As Crypto.Algorithm
+        crptin = Crypto.Algorithm.Rijndael
+        Dim kkey As String
+        kkey = "FILE-ENCRYPTION-KEY-PLACEHOLDER"
+        Crypto.EncryptionAlgorithm = crptin
+        Crypto.Key = kkey
+        Crypto.Encoding = Crypto.EncodingType.HEX
+        Crypto.EncryptFile(SourceFilePath, TargetFilePath)
+        Crypto.Clear()
+    End Sub
+
+End Class

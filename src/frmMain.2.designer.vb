@@ -1,0 +1,53 @@
+Partial Class frmMain
+    Inherits Crownwood.DotNetMagic.Forms.DotNetMagicForm
+
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents DollarToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents PercentToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents CommaToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents HelpToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CoachModeToolStripComboBox As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents CoachModeToolStripLabel As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents SaveAsExcelToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DataToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SetupToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ReportToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BulkToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TrafficFlagsToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents MainPanel As System.Windows.Forms.Panel
+    Friend WithEvents ReportTableLayoutPanel As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents FormulaBar2 As SpreadsheetGear.Windows.Forms.FormulaBar
+    Friend WithEvents WorkbookView2 As SpreadsheetGear.Windows.Forms.WorkbookView
+    Friend WithEvents ReportGroupBox As System.Windows.Forms.GroupBox
+    Friend WithEvents ExportGroupBox As System.Windows.Forms.GroupBox
+    Friend WithEvents ExportButton As System.Windows.Forms.Button
+    Friend WithEvents ExportCheckedListBox As System.Windows.Forms.CheckedListBox
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents GraphTypeCheckedListBox As System.Windows.Forms.CheckedListBox
+    Friend WithEvents KPIGroupBox As System.Windows.Forms.GroupBox
+    Friend WithEvents KPICheckedListBox As System.Windows.Forms.CheckedListBox
+    Friend WithEvents GenReportButton As System.Windows.Forms.Button
+    Friend WithEvents EndPeriodComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents StartPeriodComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents GraphsComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents TypeComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents EndPeriodLabel As System.Windows.Forms.Label
+    Friend WithEvents StartPeriodLabel As System.Windows.Forms.Label
+    Friend WithEvents GraphsLabel As System.Windows.Forms.Label
+    Friend WithEvents TypeLabel As System.Windows.Forms.Label
+    Friend WithEvents ImportTableLayoutPanel As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents FormulaBar3 As SpreadsheetGear.Windows.Forms.FormulaBar
+    Friend WithEvents WorkbookView3 As SpreadsheetGear.Windows.Forms.WorkbookView
+    Friend WithEvents MainTableLayoutPanel As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents FormulaBar1 As SpreadsheetGear.Windows.Forms.FormulaBar
+    Friend WithEvents WorkbookView1 As SpreadsheetGear.Windows.Forms.WorkbookView
+    Friend WithEvents GraphPanel As System.Windows.Forms.Panel
+    Friend WithEvents Chart6 As Dundas.Charting.WinControl.Chart
+End Class

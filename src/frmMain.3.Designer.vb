@@ -1,0 +1,49 @@
+Partial Class frmMain
+    Inherits Crownwood.DotNetMagic.Forms.DotNetMagicForm
+
+    Friend WithEvents Chart4 As Dundas.Charting.WinControl.Chart
+    Friend WithEvents Chart3 As Dundas.Charting.WinControl.Chart
+    Friend WithEvents Chart2 As Dundas.Charting.WinControl.Chart
+    Friend WithEvents Chart5 As Dundas.Charting.WinControl.Chart
+    Friend WithEvents GaugeContainer1 As Dundas.Gauges.WinControl.GaugeContainer
+    Friend WithEvents VScrollBar1 As System.Windows.Forms.VScrollBar
+    Friend WithEvents ProductRegistrationToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TerminologyToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HeadingsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FYHDTermToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ScoreWeightToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ShowAllGrphsToolStripContainer As System.Windows.Forms.ToolStripContainer
+    Friend WithEvents WorkbookView4 As SpreadsheetGear.Windows.Forms.WorkbookView
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents OutlookbarPanel As System.Windows.Forms.Panel
+    Private WithEvents TabbedGroups1 As Crownwood.DotNetMagic.Controls.TabbedGroups
+    Friend WithEvents ToolStrip2 As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripLabel3 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents DownToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents UpToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripLabel2 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents SyncToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ResourcesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ResPanel As System.Windows.Forms.Panel
+    Friend WithEvents ToolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents RestoreScoreCardToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ColorScaleToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BulkDataToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExportBulkDataToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ImportBulkDataToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents DataToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents SetupToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ReportToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BulkToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ResourcesToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ShowKPIChartsToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ShowKPIChartsToolStripComboBox As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents ShowKPIChartsModeToolStripComboBox As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents ShowKPIChartsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BulkDataToolStripComboBox As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents ToolStripLabel4 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents InsertToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents InsertPageBreakToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class
