@@ -663,7 +663,7 @@ Public Class frmExportWiz
         SaveFileDialog1.Filter = MyAppInfo.AppTitle & " File (*.xls)|*.xls"
         SaveFileDialog1.FileName = StartPeriodComboBox.SelectedItem & "_" & EndPeriodComboBox.SelectedItem
 
-        If SaveFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
+        If SaveFileDialog1.ShowDialog = System.Windows.Forms.DialogResult.OK Then
             SaveLocTextBox.Text = SaveFileDialog1.FileName
         End If
     End Sub

@@ -53,7 +53,7 @@ Public Class frmImportWiz
         OpenFileDialog1.FileName = ""
 
         ' Cancelling the dialog keeps whatever path was already shown.
-        If OpenFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
+        If OpenFileDialog1.ShowDialog = System.Windows.Forms.DialogResult.OK Then
             ImpFilePathTextBox.Text = OpenFileDialog1.FileName
         Else
             Exit Sub
@@ -62,7 +62,7 @@ Public Class frmImportWiz
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        Me.DialogResult = Windows.Forms.DialogResult.Cancel
+        Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.Close()
     End Sub
 
@@ -166,7 +166,7 @@ Public Class frmImportWiz
 
             ' OK tells the caller that the import finished. On an exception the dialog stays open,
             ' and cells already written stay changed.
-            Me.DialogResult = Windows.Forms.DialogResult.OK
+            Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()
 
         Catch ex As Exception

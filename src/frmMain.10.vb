@@ -173,7 +173,7 @@ Partial Public Class frmMain
 
             ' Protection is lifted so cells can be written; the sheet is protected again with the
             ' same password once the report is finished.
-            WorkSheet2.Unprotect("CORPRAT")
+            WorkSheet2.Unprotect("<sheet-password>")
             Dim CaptionText, Startperiod As String
             Dim referencemonth As Integer
             Dim value As Double
@@ -411,7 +411,7 @@ Partial Public Class frmMain
 
             ' Moves the selection back to A1 after the many Select calls above.
             WorkSheet2.Cells(0, 0).Select()
-            WorkSheet2.Protect("CORPRAT")
+            WorkSheet2.Protect("<sheet-password>")
 
             ' Export is offered only once a report exists; it was hidden at the start, so a run
             ' that exits early leaves it hidden.
@@ -448,7 +448,7 @@ Partial Public Class frmMain
                 ' The file name is blanked each time, so the previous export's name is not
                 ' suggested.
                 SaveFileDialog1.FileName = ""
-                If SaveFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
+                If SaveFileDialog1.ShowDialog = System.Windows.Forms.DialogResult.OK Then
                     ExportToPowerpoint(SaveFileDialog1.FileName)
                 End If
             Case 1 ' Excel
@@ -463,7 +463,7 @@ Partial Public Class frmMain
 
                 SaveFileDialog1.Filter = MyAppInfo.AppTitle + " File (*.xls)|*.xls"
                 SaveFileDialog1.FileName = ""
-                If SaveFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
+                If SaveFileDialog1.ShowDialog = System.Windows.Forms.DialogResult.OK Then
                     ExportToExcel(SaveFileDialog1.FileName)
                 End If
         End Select

@@ -881,11 +881,8 @@ Partial Public Class frmMain
             ' LCase makes the test case-insensitive, so ".ICO" files are skipped too, and every
             ' other file becomes a button.
             If LCase(TesFile.Extension) <> ".ico" Then
-                ' The file's associated shell icon is assigned to the form's Icon and turned into
-                ' the button bitmap. After the loop, the form therefore shows the icon of the last
-                ' file added.
-                Me.Icon = Icon.ExtractAssociatedIcon(TesFile.FullName)
-                bmp = Me.Icon.ToBitmap
+                ' The file's associated shell icon is turned into the button bitmap.
+                bmp = Icon.ExtractAssociatedIcon(TesFile.FullName).ToBitmap
                 ' Each button is given the file's full path plus a caption without the extension;
                 ' for example, "Intro.rtf" is shown as "Intro".
                 New_Bar.AddButton(TesFile.FullName, Path.GetFileNameWithoutExtension(TesFile.Name), bmp)

@@ -208,7 +208,7 @@ Partial Public Class frmMain
         dlg = New frmBackUpFileList
         dlg.CurScorecardFilePath = gbScoreCardFilePath
 
-        If dlg.ShowDialog = Windows.Forms.DialogResult.OK Then
+        If dlg.ShowDialog = System.Windows.Forms.DialogResult.OK Then
             IO.File.Copy(dlg.BkFilePath, gbScoreCardFilePath, True)
             LoadScoreCard(gbScoreCardFilePath, False)
         End If
@@ -255,7 +255,7 @@ Partial Public Class frmMain
         dlg.WorkbookView1 = WorkbookView1
         dlg.WorkbookView3 = WorkbookView3
 
-        If dlg.ShowDialog() = Windows.Forms.DialogResult.OK Then
+        If dlg.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             If gbProMode = ProgramMode.DATA Then
                 DataToolStripButton_Click(sender, EventArgs.Empty)
             End If
@@ -576,7 +576,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub WorkbookView2_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles WorkbookView2.MouseClick
-        If e.Button = Windows.Forms.MouseButtons.Right Then
+        If e.Button = System.Windows.Forms.MouseButtons.Right Then
             ' Opens the report context menu, with the page break items, at the click point,
             ' relative to WorkbookView2.
             ReportContextMenuStrip.Show(WorkbookView2, e.Location.X, e.Location.Y)
@@ -666,7 +666,7 @@ Partial Public Class frmMain
 
                     ' The sheet is unprotected around the row changes and protected again at the
                     ' end, both only when IsWorkSheetProtected is set.
-                    If IsWorkSheetProtected Then WorkSheet.Unprotect("CORPRAT")
+                    If IsWorkSheetProtected Then WorkSheet.Unprotect("<sheet-password>")
 
                     BulkDataComboBoxSelIndex = BulkDataToolStripComboBox.SelectedIndex
                     Select Case BulkDataToolStripComboBox.SelectedIndex
@@ -718,7 +718,7 @@ Partial Public Class frmMain
 
                     End Select
 
-                    If IsWorkSheetProtected Then WorkSheet.Protect("CORPRAT")
+                    If IsWorkSheetProtected Then WorkSheet.Protect("<sheet-password>")
                 End If
             End If
         Finally
@@ -742,11 +742,11 @@ Partial Public Class frmMain
 
             ' The break is applied to the whole row, so the active column does not matter.
             WorkSheet2.Cells(tmpRowIdx, tmpColIdx).EntireRow.PageBreak = CType(1, PageBreak)
-            WorkSheet2.Unprotect("CORPRAT")
+            WorkSheet2.Unprotect("<sheet-password>")
             WorkSheet2.Cells(tmpRowIdx, 1).Font.Color = Color.White
             WorkSheet2.Cells(tmpRowIdx, 1).Value = "PB"
             WorkSheet2.Cells(tmpRowIdx, tmpColIdx).EntireRow.Borders(CType(5, BordersIndex)).LineStyle = LineStyle.Double
-            WorkSheet2.Protect("CORPRAT")
+            WorkSheet2.Protect("<sheet-password>")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error in InsertPageBreakToolStripMenuItem_Click", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         Finally
@@ -770,11 +770,11 @@ Partial Public Class frmMain
 
                 If UCase(WorkSheet2.Cells(tmpRowIdx, 1).Value) = "PB" Then
                     WorkSheet2.Cells(tmpRowIdx, tmpColIdx).EntireRow.PageBreak = PageBreak.None
-                    WorkSheet2.Unprotect("CORPRAT")
+                    WorkSheet2.Unprotect("<sheet-password>")
                     WorkSheet2.Cells(tmpRowIdx, 1).Font.Color = Color.White
                     WorkSheet2.Cells(tmpRowIdx, 1).Value = ""
                     WorkSheet2.Cells(tmpRowIdx, tmpColIdx).EntireRow.Borders(CType(5, BordersIndex)).LineStyle = LineStyle.None
-                    WorkSheet2.Protect("CORPRAT")
+                    WorkSheet2.Protect("<sheet-password>")
                 End If
             Catch ex As Exception
                 MessageBox.Show(ex.Message, "Error in RemovePageBreakToolStripMenuItem_Click", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)

@@ -376,7 +376,7 @@ Partial Public Class frmMain
                         If NumDP = "2" Then
                             WorkBook.ActiveWorksheet.Range("KPI_" & a).NumberFormat = "0.00%;(0.00%)"
                         ElseIf NumDP = "1" Then
-                            WorkBook.ActiveWorksheet.Range("KPI_" & a).NumberFormat = "0.0%;(0%)"
+                            WorkBook.ActiveWorksheet.Range("KPI_" & a).NumberFormat = "0.0%;(0.0%)"
                         Else
                             WorkBook.ActiveWorksheet.Range("KPI_" & a).NumberFormat = "0%;(0%)"
                         End If
@@ -464,7 +464,7 @@ Partial Public Class frmMain
                         If NumDP = "2" Then
                             WorkBook.ActiveWorksheet.Range("KPI_" & a & "_bulk").NumberFormat = "0.00%;(0.00%)"
                         ElseIf NumDP = "1" Then
-                            WorkBook.ActiveWorksheet.Range("KPI_" & a & "_bulk").NumberFormat = "0.0%;(0%)"
+                            WorkBook.ActiveWorksheet.Range("KPI_" & a & "_bulk").NumberFormat = "0.0%;(0.0%)"
                         Else
                             WorkBook.ActiveWorksheet.Range("KPI_" & a & "_bulk").NumberFormat = "0%;(0%)"
                         End If

@@ -557,7 +557,7 @@ Partial Class frmMain
                     If cnt = 0 Then
                         slideBody = slideBody & vbCr & "% of Target : " & notes
                     Else
-                        slideBody = slideBody & vbCr & "Variance" & notes
+                        slideBody = slideBody & vbCr & "Variance : " & notes
                     End If
                 End If
                 slideTitle = CStr("'" & WorkSheet2.Cells(5 + i * 5 - 2, 0).Value & "'")

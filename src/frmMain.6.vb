@@ -43,7 +43,7 @@ Partial Public Class frmMain
                 Next
                 ' A protected sheet refuses shape and column changes, so protection is lifted
                 ' first and put back afterwards only when IsWorkSheetProtected is set.
-                If IsWorkSheetProtected Then TemWorkBook.Worksheets("ScorecardCurrent").Unprotect("<worksheet-password>")
+                If IsWorkSheetProtected Then TemWorkBook.Worksheets("ScorecardCurrent").Unprotect("<sheet-password>")
                 ' The five named combo shapes are deleted by name; if any of them is missing, the
                 ' call throws and the Catch reports it, so no export is written.
                 TemWorkBook.Worksheets("ScorecardCurrent").Shapes("StartYearCombo").Delete()
@@ -58,7 +58,7 @@ Partial Public Class frmMain
                 Next
                 ' Columns G through AT are hidden across the whole sheet.
                 TemWorkBook.Worksheets("ScorecardCurrent").Cells("G1:AT1").EntireColumn.Hidden = True
-                If IsWorkSheetProtected Then TemWorkBook.Worksheets("ScorecardCurrent").Protect("<worksheet-password>")
+                If IsWorkSheetProtected Then TemWorkBook.Worksheets("ScorecardCurrent").Protect("<sheet-password>")
 
                 ' The export is written in the Excel 97-2003 format to match the .xls filter.
                 TemWorkBook.SaveAs(SaveFileDialog1.FileName, SpreadsheetGear.FileFormat.Excel8)
@@ -299,7 +299,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub RemoveAllPageBreakLines()
         Dim intCol As Integer
-        WorkSheet2.Unprotect("<worksheet-password>")
+        WorkSheet2.Unprotect("<sheet-password>")
         ' The loop variable walks the zero-based rows 0 through EndRowOfReport minus 1; a count of
         ' 0 or less does nothing.
         For intCol = 0 To EndRowOfReport - 1
@@ -309,7 +309,7 @@ Partial Public Class frmMain
         Next intCol
         ' The sheet is protected again with the same password, so it ends protected even if it
         ' started unprotected.
-        WorkSheet2.Protect("<worksheet-password>")
+        WorkSheet2.Protect("<sheet-password>")
     End Sub
 
     ''' <summary>
@@ -318,13 +318,13 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub RestoreAllPageBreakLines()
         Dim intCol As Integer
-        WorkSheet2.Unprotect("<worksheet-password>")
+        WorkSheet2.Unprotect("<sheet-password>")
         For intCol = 0 To EndRowOfReport - 1
             If UCase(WorkSheet2.Cells(intCol, 1).Value) = "PB" Then
                 WorkSheet2.Cells(intCol, 1).EntireRow.Borders(5).LineStyle = SpreadsheetGear.LineStyle.Continuous
             End If
         Next intCol
-        WorkSheet2.Protect("<worksheet-password>")
+        WorkSheet2.Protect("<sheet-password>")
     End Sub
 
     ''' <summary>

@@ -192,7 +192,7 @@ Partial Public Class frmMain
 
                 ' This block maps column 4 to TextPlan columns 10 onward (theRow - 19) and column
                 ' 5 to columns 17 onward (theRow - 12).
-                Case 29 To 36
+                Case 29 To 35
                     Select Case theCol
 
                         Case 4
@@ -281,9 +281,9 @@ Partial Public Class frmMain
                 FYStartDayMonth = .Cells(38, 7).Value.ToString
             End With
             FYStartDate = CDate(AlterDateString(FYStartDayMonth & "-" & FYEndDayMonth))
-            ' Built as "month-year" from the month before the start month and the following year;
-            ' a start in July 2023 gives the string "6-2024".
-            FYDayBeforeStartDate = CDate(CStr(FYStartDate.Month - 1) & "-" & (FYStartDate.Year + 1).ToString)
+            ' The month before the start month, one year later: a start in July 2023 gives June
+            ' 2024, and a start in January 2023 gives December 2023.
+            FYDayBeforeStartDate = FYStartDate.AddMonths(11)
             ' Despite its name, this value from HistoricalData cell (11,3) is used as the earliest
             ' date the scorecard may show.
             FYEndDate = CDate(AlterDateString(Trim(workbook.Worksheets("HistoricalData").Cells(11, 3).Text)))
@@ -524,7 +524,7 @@ Partial Public Class frmMain
             If IsWorkSheetProtected Then
                 ' The sheet is unprotected only while the format is written and protected again
                 ' below.
-                WorkSheet.Unprotect("CORPRAT")
+                WorkSheet.Unprotect("<sheet-password>")
             End If
             Rng = WorkbookView1.RangeSelection
             firstRowCount = Rng.Row
@@ -577,7 +577,7 @@ Partial Public Class frmMain
 
 
             If IsWorkSheetProtected Then
-                WorkSheet.Protect("CORPRAT")
+                WorkSheet.Protect("<sheet-password>")
             End If
 
 
@@ -607,12 +607,12 @@ Partial Public Class frmMain
             ' the dialog edits.
             If Not IsReportWBV Then
                 If IsWorkSheetProtected Then
-                    WorkbookView1.ActiveWorksheet.Unprotect("CORPRAT")
+                    WorkbookView1.ActiveWorksheet.Unprotect("<sheet-password>")
                 End If
                 workbookSet = WorkbookView1.ActiveWorkbookSet
             Else
                 If IsWorkSheetProtected Then
-                    WorkbookView2.ActiveWorksheet.Unprotect("CORPRAT")
+                    WorkbookView2.ActiveWorksheet.Unprotect("<sheet-password>")
                 End If
                 workbookSet = WorkbookView2.ActiveWorkbookSet
             End If
@@ -624,12 +624,12 @@ Partial Public Class frmMain
                 ' The dialog is modal, so the sheet is protected again only after it closes.
                 dlg.ShowDialog(WorkbookView1)
                 If IsWorkSheetProtected Then
-                    WorkbookView1.ActiveWorksheet.Protect("CORPRAT")
+                    WorkbookView1.ActiveWorksheet.Protect("<sheet-password>")
                 End If
             Else
                 dlg.ShowDialog(WorkbookView2)
                 If IsWorkSheetProtected Then
-                    WorkbookView2.ActiveWorksheet.Protect("CORPRAT")
+                    WorkbookView2.ActiveWorksheet.Protect("<sheet-password>")
                 End If
             End If
         Finally
@@ -710,10 +710,10 @@ Partial Public Class frmMain
                 End If
 
             ElseIf ResPanel.Visible AndAlso ResPanel.Controls.Count > 0 Then
-                Dim resControl As Control = ResPanel.Controls(0)
-                ' Only the panel's first child is checked, and only when its Tag equals "Tern1";
-                ' the editor is then refreshed to redraw the cut.
-                If resControl.Tag = "Tern1" Then
+                Dim resControl As Control = Tern1
+                ' Only while the notes editor is the shown child; the editor is then refreshed to
+                ' redraw the cut.
+                If resControl.Visible Then
                     Tern1.TerCommand(628)
                     Tern1.Refresh()
                 End If

@@ -44,10 +44,9 @@ Partial Public Class frmMain
             Else
                 If ResPanel.Visible Then
                     If ResPanel.Controls.Count > 0 Then
-                        ' Only the first control in ResPanel is checked; any other controls in the
-                        ' panel do not affect whether Tern1 gets the command.
-                        Dim c As Control = ResPanel.Controls(0)
-                        If c.Tag = "Tern1" Then
+                        ' Only while the notes editor is the shown child of ResPanel.
+                        Dim c As Control = Tern1
+                        If c.Visible Then
                             Tern1.TerCommand(629)
                         End If
                     End If
@@ -91,8 +90,8 @@ Partial Public Class frmMain
             Else
                 If ResPanel.Visible Then
                     If ResPanel.Controls.Count > 0 Then
-                        Dim c As Control = ResPanel.Controls(0)
-                        If c.Tag = "Tern1" Then
+                        Dim c As Control = Tern1
+                        If c.Visible Then
                             Tern1.TerCommand(630)
                         End If
                     End If
@@ -116,7 +115,7 @@ Partial Public Class frmMain
                 If Clipboard.ContainsText Then
                     ' Cancelling the dialog leaves the sheet untouched. The paste, and the calls
                     ' around it, run only on OK.
-                    If frm.ShowDialog = Windows.Forms.DialogResult.OK Then
+                    If frm.ShowDialog = System.Windows.Forms.DialogResult.OK Then
                         DetectChangeInWorksheets()
                         ' PasteType, Operation, SkipBlankCells and TransposeCells are used as they
                         ' stand once the dialog closes with OK.
@@ -156,13 +155,13 @@ Partial Public Class frmMain
                 ws = workbook.Worksheets(i)
                 If ws.Name = "ScorecardCurrent" Or ws.Name = "Setup" Or ws.Name = "HistoricalData" Then
                     If IsWorkSheetProtected Then
-                        ws.Protect("<WORKSHEET_PASSWORD>")
+                        ws.Protect("<sheet-password>")
                         OnOffToolStripMenuItem.Text = "Turn Off"
                     Else
                         ' Unprotect is called only on sheets that are protected. If none of the
                         ' three is protected, the caption stays as it was.
                         If ws.ProtectContents = True Then
-                            ws.Unprotect("<WORKSHEET_PASSWORD>")
+                            ws.Unprotect("<sheet-password>")
                             OnOffToolStripMenuItem.Text = "Turn On"
                         End If
                     End If

@@ -184,7 +184,7 @@ Public Class frmPageSetup
             IsScoreCardModified = True
             ' ShowDialog's caller sees OK only on this path. Close runs inside the Try, and the
             ' lock is released in the Finally afterwards.
-            Me.DialogResult = Windows.Forms.DialogResult.OK
+            Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()
         Finally
             m_WorkBookView.ReleaseLock()
@@ -194,7 +194,7 @@ Public Class frmPageSetup
     Private Sub btnCancel_Click(sender As System.Object, e As System.EventArgs) Handles btnCancel.Click
         ' Nothing is written to the worksheet here, so changes made in the dialog are simply
         ' dropped.
-        Me.DialogResult = Windows.Forms.DialogResult.Cancel
+        Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.Close()
     End Sub
 

@@ -1,0 +1,174 @@
+' Stand-in for SpreadsheetGear (SpreadsheetGear.Windows.Forms): what the view reads from the workbook stand-in
+' (NPOI cells and formats, selection, shapes) and the cell painting shared by the screen and the printer.
+Imports NPOI.HSSF.UserModel
+Imports SS = NPOI.SS.UserModel
+
+Namespace SpreadsheetGear.Windows.Forms
+
+    ''' <summary>A shown row or column: index, start and size in device units.</summary>
+    Friend Structure Band
+        Public I As Integer, P As Single, S As Single
+        Public Sub New(i As Integer, p As Single, s As Single)
+            Me.I = i : Me.P = p : Me.S = s
+        End Sub
+    End Structure
+
+    Friend NotInheritable Class ViewCore
+
+        Private Shared ReadOnly _fonts As New Dictionary(Of String, Font)
+
+        Friend Shared Function StyleOf(ws As Worksheet, r As Integer, c As Integer) As HSSFCellStyle
+            Return New Range(ws, r, c, r, c).StyleAt(r, c)
+        End Function
+
+        Friend Shared Function Locked(ws As Worksheet, r As Integer, c As Integer) As Boolean
+            Return StyleOf(ws, r, c).IsLocked
+        End Function
+
+        Friend Shared Function EditText(ws As Worksheet, r As Integer, c As Integer) As String
+            Return ws.Cells(r, c).Formula
+        End Function
+
+        Friend Shared Function LastRow(ws As Worksheet) As Integer
+            Return ws.Sheet.LastRowNum
+        End Function
+
+        Friend Shared Function LastCol(ws As Worksheet) As Integer
+            Dim m = 0
+            For r = 0 To ws.Sheet.LastRowNum
+                Dim row = ws.Sheet.GetRow(r)
+                If row IsNot Nothing Then m = Math.Max(m, row.LastCellNum - 1)
+            Next
+            Return m
+        End Function
+
+        ''' <summary>r1, c1, r2, c2, active row, active column.</summary>
+        Friend Shared Function GetSel(ws As Worksheet) As Integer()
+            Dim s = ws.Selection
+            If s Is Nothing Then Return {0, 0, 0, 0, 0, 0}
+            Dim ar = ws.ViewActiveRow, ac = ws.ViewActiveCol
+            If ar < s.R1 OrElse ar > s.R2 OrElse ac < s.C1 OrElse ac > s.C2 Then ar = s.R1 : ac = s.C1
+            Return {s.R1, s.C1, s.R2, s.C2, ar, ac}
+        End Function
+
+        Friend Shared Sub SetSel(ws As Worksheet, r1 As Integer, c1 As Integer, r2 As Integer, c2 As Integer, ar As Integer, ac As Integer)
+            ws.Cells(r1, c1, r2, c2).Select()
+            ws.ViewActiveRow = ar : ws.ViewActiveCol = ac
+        End Sub
+
+        Friend Shared Function CellFont(ws As Worksheet, r As Integer, c As Integer, k As Single, unit As GraphicsUnit) As Font
+            Return FontOf(ws, StyleOf(ws, r, c), k, unit)
+        End Function
+
+        Private Shared Function FontOf(ws As Worksheet, st As HSSFCellStyle, k As Single, unit As GraphicsUnit) As Font
+            Dim f = st.GetFont(ws.Book.Book)
+            Dim fs = If(f.IsBold, FontStyle.Bold, FontStyle.Regular) Or If(f.IsItalic, FontStyle.Italic, FontStyle.Regular) Or
+                     If(f.Underline <> SS.FontUnderlineType.None, FontStyle.Underline, FontStyle.Regular)
+            Dim key = f.FontName & "|" & f.FontHeightInPoints * k & "|" & fs & "|" & unit
+            Dim font As Font = Nothing
+            If Not _fonts.TryGetValue(key, font) Then
+                font = New Font(f.FontName, CSng(Math.Max(1, f.FontHeightInPoints * k)), fs, unit)
+                _fonts(key) = font
+            End If
+            Return font
+        End Function
+
+        Private Shared Function IsEmpty(ws As Worksheet, r As Integer, c As Integer) As Boolean
+            Dim row = ws.Sheet.GetRow(r)
+            Dim cell = If(row Is Nothing, Nothing, row.GetCell(c))
+            Return cell Is Nothing OrElse cell.CellType = SS.CellType.Blank
+        End Function
+
+        ''' <summary>Paints fills, gridlines, borders and formatted text of the given rows x columns.</summary>
+        Friend Shared Sub DrawCells(g As Graphics, ws As Worksheet, rows As List(Of Band), cols As List(Of Band), k As Single,
+                                    unit As GraphicsUnit, grid As Boolean, bw As Boolean)
+            Dim book = ws.Book
+            Using gp As New Pen(Color.FromArgb(208, 215, 229), 0)
+                For Each rb In rows
+                    For Each cb In cols
+                        Dim st = StyleOf(ws, rb.I, cb.I)
+                        If Not bw AndAlso st.FillPattern = SS.FillPattern.SolidForeground Then
+                            Dim fc = book.ToColor(st.FillForegroundColor)
+                            If Not fc.IsEmpty Then
+                                Using b As New SolidBrush(fc)
+                                    g.FillRectangle(b, cb.P, rb.P, cb.S, rb.S)
+                                End Using
+                            End If
+                        End If
+                        If grid Then g.DrawRectangle(gp, cb.P, rb.P, cb.S, rb.S)
+                    Next
+                Next
+            End Using
+            For Each rb In rows
+                For ci = 0 To cols.Count - 1
+                    Dim cb = cols(ci), st = StyleOf(ws, rb.I, cb.I)
+                    Edge(g, book, st.BorderTop, st.TopBorderColor, cb.P, rb.P, cb.P + cb.S, rb.P, k, bw)
+                    Edge(g, book, st.BorderBottom, st.BottomBorderColor, cb.P, rb.P + rb.S, cb.P + cb.S, rb.P + rb.S, k, bw)
+                    Edge(g, book, st.BorderLeft, st.LeftBorderColor, cb.P, rb.P, cb.P, rb.P + rb.S, k, bw)
+                    Edge(g, book, st.BorderRight, st.RightBorderColor, cb.P + cb.S, rb.P, cb.P + cb.S, rb.P + rb.S, k, bw)
+                    If IsEmpty(ws, rb.I, cb.I) Then Continue For
+                    Dim rng = New Range(ws, rb.I, cb.I, rb.I, cb.I), t = rng.Text
+                    If t = "" Then Continue For
+                    Dim font = FontOf(ws, st, k, unit), pad = 1.5F * k
+                    Dim rect As New RectangleF(cb.P + pad, rb.P, cb.S - 2 * pad, rb.S)
+                    Using sf As New StringFormat(If(st.WrapText, 0, StringFormatFlags.NoWrap))
+                        Select Case st.Alignment
+                            Case SS.HorizontalAlignment.Center, SS.HorizontalAlignment.CenterSelection : sf.Alignment = StringAlignment.Center
+                            Case SS.HorizontalAlignment.Right : sf.Alignment = StringAlignment.Far
+                            Case SS.HorizontalAlignment.General
+                                Dim v = rng.Value
+                                If TypeOf v Is Double Then sf.Alignment = StringAlignment.Far
+                                If TypeOf v Is Boolean Then sf.Alignment = StringAlignment.Center
+                        End Select
+                        sf.LineAlignment = If(st.VerticalAlignment = SS.VerticalAlignment.Top, StringAlignment.Near,
+                                              If(st.VerticalAlignment = SS.VerticalAlignment.Center, StringAlignment.Center, StringAlignment.Far))
+                        If sf.Alignment = StringAlignment.Near AndAlso Not st.WrapText AndAlso g.MeasureString(t, font).Width > rect.Width Then
+                            For cj = ci + 1 To cols.Count - 1
+                                If Not IsEmpty(ws, rb.I, cols(cj).I) Then Exit For
+                                rect.Width += cols(cj).S
+                            Next
+                        End If
+                        Dim fc = If(bw, Color.Empty, book.ToColor(st.GetFont(book.Book).Color))
+                        Using b As New SolidBrush(If(fc.IsEmpty, Color.Black, fc))
+                            g.DrawString(t, font, b, rect, sf)
+                        End Using
+                    End Using
+                Next
+            Next
+        End Sub
+
+        Private Shared Sub Edge(g As Graphics, book As Workbook, style As SS.BorderStyle, colour As Short, x1 As Single, y1 As Single,
+                                x2 As Single, y2 As Single, k As Single, bw As Boolean)
+            If style = SS.BorderStyle.None Then Return
+            Dim c = If(bw, Color.Empty, book.ToColor(colour))
+            Dim w = If(style = SS.BorderStyle.Medium OrElse style = SS.BorderStyle.Thick, If(style = SS.BorderStyle.Thick, 2.25F, 1.5F) * k, 0)
+            Using p As New Pen(If(c.IsEmpty, Color.Black, c), w)
+                If style = SS.BorderStyle.Dashed OrElse style = SS.BorderStyle.Dotted Then p.DashStyle = System.Drawing.Drawing2D.DashStyle.Dash
+                If style = SS.BorderStyle.Double Then
+                    Dim dx = If(y1 = y2, 0, k), dy = If(y1 = y2, k, 0)
+                    g.DrawLine(p, x1 - dx, y1 - dy, x2 - dx, y2 - dy)
+                    g.DrawLine(p, x1 + dx, y1 + dy, x2 + dx, y2 + dy)
+                Else
+                    g.DrawLine(p, x1, y1, x2, y2)
+                End If
+            End Using
+        End Sub
+
+        ''' <summary>Visible pictures (image, place in points) of a sheet.</summary>
+        Friend Shared Function Pictures(ws As Worksheet) As List(Of KeyValuePair(Of Image, RectangleF))
+            Dim L As New List(Of KeyValuePair(Of Image, RectangleF))
+            For Each s In ws.ShapeList.Items
+                If s.Kind = 0 AndAlso s.Visible AndAlso s.Image IsNot Nothing Then
+                    L.Add(New KeyValuePair(Of Image, RectangleF)(s.Image, New RectangleF(CSng(s.Left), CSng(s.Top), CSng(s.Width), CSng(s.Height))))
+                End If
+            Next
+            Return L
+        End Function
+
+        ''' <summary>The form-control drop-downs of a sheet.</summary>
+        Friend Shared Function DropDowns(ws As Worksheet) As List(Of SpreadsheetGear.Shapes.Shape)
+            Return ws.ShapeList.Items.FindAll(Function(s) s.Kind = 1)
+        End Function
+    End Class
+
+End Namespace
