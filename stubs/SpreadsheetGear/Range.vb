@@ -568,7 +568,7 @@ Namespace SpreadsheetGear
             Dim doFormats = type = PasteType.All OrElse type = PasteType.AllExceptBorders OrElse type = PasteType.Formats
             Dim doNumFormat = doFormats OrElse type = PasteType.ValuesAndNumberFormats OrElse type = PasteType.FormulasAndNumberFormats
             Dim sameBook = dest.Book Is Book
-            Dim lastRow = Math.Min(R2, Math.Max(Ws.Sheet.LastRowNum, dest.Ws.Sheet.LastRowNum))
+            Dim lastRow = Math.Min(R2, Math.Max(Ws.Sheet.LastRowNum, R1 + dest.Ws.Sheet.LastRowNum))
             ' Read everything first: source and destination may overlap.
             Dim items As New List(Of Object())
             For r = R1 To lastRow

@@ -310,7 +310,11 @@ Namespace SpreadsheetGear.Shapes
             If Pic Is Nothing Then Return
             Owner.Patriarch.RemoveShape(Pic)
             Dim bse = Ws.Book.Book.Workbook.GetBSERecord(Pic.PictureIndex)
-            If bse IsNot Nothing AndAlso bse.BlipRecord IsNot Nothing Then bse.BlipRecord.PictureData = TinyPng
+            If bse IsNot Nothing AndAlso bse.BlipRecord IsNot Nothing Then
+                bse.BlipRecord.PictureData = TinyPng
+                bse.Size = bse.BlipRecord.RecordSize
+                bse.Ref = 0
+            End If
             Pic = Nothing
         End Sub
 

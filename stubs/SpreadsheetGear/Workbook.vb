@@ -94,7 +94,7 @@ Namespace SpreadsheetGear
         ''' <summary>Opens a BIFF8 workbook whatever the file's extension; throws if it is not one.</summary>
         Public Shared Function GetWorkbook(ByVal fileName As String, ByVal culture As CultureInfo) As IWorkbook
             Dim book As New HSSFWorkbook(New MemoryStream(File.ReadAllBytes(fileName)))
-            Return New Workbook(book, Path.GetFullPath(fileName), culture)
+            Return New Workbook(book, fileName, culture)
         End Function
 
         ''' <summary>A new workbook with one empty sheet (Book1 / Sheet1).</summary>
@@ -185,7 +185,8 @@ Namespace SpreadsheetGear
 
         Public ReadOnly Property Name As String Implements IWorkbook.Name
             Get
-                Return If(_path Is Nothing, "Book1", IO.Path.GetFileName(_path))
+                If _path Is Nothing Then Return "Book1"
+                Return _path.Substring(_path.LastIndexOfAny({"/"c, "\"c}) + 1)
             End Get
         End Property
 
@@ -207,12 +208,24 @@ Namespace SpreadsheetGear
 
         Public Sub SaveAs(ByVal fileName As String, ByVal fileFormat As FileFormat) Implements IWorkbook.SaveAs
             Write(fileName)
-            _path = IO.Path.GetFullPath(fileName)
+            _path = fileName
         End Sub
 
         Private Sub Write(ByVal fileName As String)
+            ' Store current formula results too (readers that do not recalculate see them); Excel recalculates anyway.
+            If Dirty Then Eval.ClearAllCachedResultValues() : Dirty = False
             For Each s In Sheets
                 s.SaveShapes()
+                For Each row As SS.IRow In s.Sheet
+                    For Each cell In row.Cells
+                        If cell.CellType = SS.CellType.Formula Then
+                            Try
+                                Eval.EvaluateFormulaCell(cell)
+                            Catch ex As Exception
+                            End Try
+                        End If
+                    Next
+                Next
             Next
             Book.ForceFormulaRecalculation = True
             Dim ms As New MemoryStream()
@@ -338,6 +351,7 @@ Namespace SpreadsheetGear
             End While
             Dim ws As New Worksheet(Me, CType(Book.CreateSheet("Sheet" & n), HSSFSheet))
             Sheets.Add(ws)
+            Eval = New HSSFFormulaEvaluator(Book)
             Return ws
         End Function
 

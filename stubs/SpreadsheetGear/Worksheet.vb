@@ -152,6 +152,7 @@ Namespace SpreadsheetGear
             Dim active = Book.Book.ActiveSheetIndex
             Book.Book.RemoveSheetAt(i)
             Book.Sheets.RemoveAt(i)
+            Book.Eval = New HSSFFormulaEvaluator(Book.Book)
             If Book.Sheets.Count > 0 Then Book.Activate(Book.Sheets(Math.Max(0, Math.Min(If(active > i, active - 1, active), Book.Sheets.Count - 1))))
         End Sub
 

@@ -32,26 +32,14 @@ Namespace SpreadsheetGear.Windows.Forms
                     AddRow("Horizontal", al, Sub() r.HorizontalAlignment = CType(al.SelectedIndex, HAlign), Function() al.SelectedIndex <> r.HorizontalAlignment)
                 End If
                 If (categories And RangeExplorerCategoryFlags.Border) <> 0 Then
-                    Dim edges = {BordersIndex.EdgeTop, BordersIndex.EdgeBottom, BordersIndex.EdgeLeft, BordersIndex.EdgeRight}
-                    For Each ix In edges
+                    For Each ix In {BordersIndex.EdgeTop, BordersIndex.EdgeBottom, BordersIndex.EdgeLeft, BordersIndex.EdgeRight}
                         Dim i = ix, ls = Choice(GetType(LineStyle), r.Borders(i).LineStyle)
                         AddRow(ix.ToString().Substring(4) & " border", ls, Sub() r.Borders(i).LineStyle = CType(ls.SelectedIndex, LineStyle),
                                Function() ls.SelectedIndex <> r.Borders(i).LineStyle)
                     Next
-                    ColourRow("Border colour", r.Borders(BordersIndex.EdgeTop).Color, Sub(c)
-                                                                                          For Each ix In edges
-                                                                                              r.Borders(ix).Color = c
-                                                                                          Next
-                                                                                      End Sub)
                 End If
                 If (categories And RangeExplorerCategoryFlags.Interior) <> 0 Then
-                    ColourRow("Fill", r.Interior.Color, Sub(c)
-                                                            If c.IsEmpty Then
-                                                                CType(r, Range).Restyle(Sub(p) p(Workbook.PATTERN) = 0)
-                                                            Else
-                                                                r.Interior.Color = c
-                                                            End If
-                                                        End Sub)
+                    ColourRow("Fill", r.Interior.Color, Sub(c) r.Interior.Color = c)
                 End If
                 If (categories And RangeExplorerCategoryFlags.Protection) <> 0 Then
                     Dim lk As New CheckBox With {.Text = "Locked", .Checked = r.Locked}
@@ -83,7 +71,7 @@ Namespace SpreadsheetGear.Windows.Forms
                        End Sub)
         End Sub
 
-        ''' <summary>A colour button (ColorDialog) with a "None" choice that gives Color.Empty.</summary>
+        ''' <summary>A colour button (ColorDialog); "None" while the range has no colour.</summary>
         Private Sub ColourRow(caption As String, value As Color, apply As Action(Of Color))
             Dim b As New Button With {.Width = 80, .FlatStyle = FlatStyle.Flat, .BackColor = If(value.IsEmpty, SystemColors.Control, value),
                                       .Text = If(value.IsEmpty, "None", "")}

@@ -29,33 +29,6 @@ Namespace SpreadsheetGear.Windows.Forms
             Return ws.Cells(r, c).Formula
         End Function
 
-        Friend Shared Function LastRow(ws As Worksheet) As Integer
-            Return ws.Sheet.LastRowNum
-        End Function
-
-        Friend Shared Function LastCol(ws As Worksheet) As Integer
-            Dim m = 0
-            For r = 0 To ws.Sheet.LastRowNum
-                Dim row = ws.Sheet.GetRow(r)
-                If row IsNot Nothing Then m = Math.Max(m, row.LastCellNum - 1)
-            Next
-            Return m
-        End Function
-
-        ''' <summary>r1, c1, r2, c2, active row, active column.</summary>
-        Friend Shared Function GetSel(ws As Worksheet) As Integer()
-            Dim s = ws.Selection
-            If s Is Nothing Then Return {0, 0, 0, 0, 0, 0}
-            Dim ar = ws.ViewActiveRow, ac = ws.ViewActiveCol
-            If ar < s.R1 OrElse ar > s.R2 OrElse ac < s.C1 OrElse ac > s.C2 Then ar = s.R1 : ac = s.C1
-            Return {s.R1, s.C1, s.R2, s.C2, ar, ac}
-        End Function
-
-        Friend Shared Sub SetSel(ws As Worksheet, r1 As Integer, c1 As Integer, r2 As Integer, c2 As Integer, ar As Integer, ac As Integer)
-            ws.Cells(r1, c1, r2, c2).Select()
-            ws.ViewActiveRow = ar : ws.ViewActiveCol = ac
-        End Sub
-
         Friend Shared Function CellFont(ws As Worksheet, r As Integer, c As Integer, k As Single, unit As GraphicsUnit) As Font
             Return FontOf(ws, StyleOf(ws, r, c), k, unit)
         End Function

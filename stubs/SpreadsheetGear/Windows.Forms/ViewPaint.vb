@@ -124,6 +124,7 @@ Namespace SpreadsheetGear.Windows.Forms
                 End Using
             End If
             MyBase.OnPaint(e)
+            If Bar IsNot Nothing Then Bar.RefreshBar()
         End Sub
 
         ''' <summary>Start (X) and length (Width) on screen of the shown part of rows or columns i1..i2.</summary>

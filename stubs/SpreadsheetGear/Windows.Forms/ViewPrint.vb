@@ -18,42 +18,41 @@ Namespace SpreadsheetGear.Windows.Forms
             End Using
         End Sub
 
-        ''' <summary>Renders the pages to images (no printer needed) and shows them in a modal window.</summary>
+        ''' <summary>Draws the pages on 100 dpi bitmaps (no printer needed) and shows them in a modal window.</summary>
         Public Sub PrintPreview()
-            Dim shots As New PageShots
-            Using doc = MakeDoc()
-                doc.PrintController = shots
-                doc.Print()
-            End Using
+            Dim w = 827, h = 1169, pages As New List(Of Image), more = True
+            Try
+                Dim ps = New PrinterSettings().DefaultPageSettings.PaperSize
+                w = ps.Width : h = ps.Height
+            Catch ex As Exception
+            End Try
+            If Cur.PageSetup.Orientation = PageOrientation.Landscape Then
+                Dim t = w : w = h : h = t
+            End If
+            _page = 0
+            While more
+                Dim b As New Bitmap(w, h)
+                b.SetResolution(100, 100)
+                Using g = Graphics.FromImage(b)
+                    g.Clear(Color.White)
+                    Dim e As New PrintPageEventArgs(g, Rectangle.Empty, New Rectangle(0, 0, w, h), Nothing)
+                    PrintPage(Me, e)
+                    more = e.HasMorePages
+                End Using
+                pages.Add(b)
+            End While
             Using dlg As New Form With {.Text = "Print Preview", .Width = 900, .Height = 700, .StartPosition = FormStartPosition.CenterParent, .ShowInTaskbar = False}
                 Dim flow As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .AutoScroll = True, .FlowDirection = FlowDirection.TopDown, .WrapContents = False, .BackColor = Color.Gray}
-                For Each img In shots.Pages
+                For Each img In pages
                     flow.Controls.Add(New PictureBox With {.Image = img, .SizeMode = PictureBoxSizeMode.AutoSize, .Margin = New Padding(10)})
                 Next
                 dlg.Controls.Add(flow)
                 dlg.ShowDialog(Me)
-                For Each img In shots.Pages
-                    img.Dispose()
-                Next
             End Using
+            For Each img In pages
+                img.Dispose()
+            Next
         End Sub
-
-        ''' <summary>A print controller that draws each page on a 100 dpi bitmap.</summary>
-        Private Class PageShots
-            Inherits PrintController
-            Friend ReadOnly Pages As New List(Of Image)
-            Public Overrides Function OnStartPage(document As PrintDocument, e As PrintPageEventArgs) As Graphics
-                Dim b As New Bitmap(Math.Max(1, e.PageBounds.Width), Math.Max(1, e.PageBounds.Height))
-                b.SetResolution(100, 100)
-                Pages.Add(b)
-                Dim g = Graphics.FromImage(b)
-                g.Clear(Color.White)
-                Return g
-            End Function
-            Public Overrides Sub OnEndPage(document As PrintDocument, e As PrintPageEventArgs)
-                e.Graphics.Dispose()
-            End Sub
-        End Class
 
         Private Function MakeDoc() As PrintDocument
             Dim doc As New PrintDocument With {.DocumentName = _book.Name}
@@ -111,7 +110,11 @@ Namespace SpreadsheetGear.Windows.Forms
             If _page = 0 Then
                 Dim a = ps.PrintArea, r As IRange = Nothing
                 If Not String.IsNullOrEmpty(a) Then r = ws.Cells(a)
-                If r Is Nothing Then r = ws.Cells(0, 0, ViewCore.LastRow(ws), ViewCore.LastCol(ws))
+                If r Is Nothing Then
+                    Dim lr, lc As Integer
+                    ws.UsedExtent(lr, lc)
+                    r = ws.Cells(0, 0, Math.Max(0, lr), Math.Max(0, lc))
+                End If
                 Paginate(ws, w, h, r.Row, r.Column, r.Row + r.RowCount - 1, r.Column + r.ColumnCount - 1)
             End If
             Dim pg = _pages(_page), s = _scale

@@ -28,7 +28,6 @@ Namespace SpreadsheetGear.Windows.Forms
 
         Private _book As IWorkbook
         Private _lock As Integer
-        Private _dispRef As String
         Private _maxR As Integer = -1, _maxC As Integer = -1
         Private ReadOnly _vs As New VScrollBar, _hs As New HScrollBar
         Private ReadOnly _ed As New EditBox
@@ -36,7 +35,6 @@ Namespace SpreadsheetGear.Windows.Forms
         Private _er, _ec As Integer          ' moving corner of a shift-extended selection
         Private _drag As Boolean, _selBefore As String, _forceSel As Boolean
         Private ReadOnly _combos As New List(Of ComboBox)
-        Private _syncing As Boolean
         Friend Bar As FormulaBar
 
         Public Sub New()
@@ -68,7 +66,6 @@ Namespace SpreadsheetGear.Windows.Forms
             End Function
         End Class
 
-#Region "Workbook, sheet, selection"
         Public Sub GetLock()
             _lock += 1
         End Sub
@@ -124,12 +121,8 @@ Namespace SpreadsheetGear.Windows.Forms
         End Property
 
         ''' <summary>"A1:F68" or "[Book]Sheet!A1:F68": the area that is shown and can be scrolled to.</summary>
-        Public Property DisplayReference As String
-            Get
-                Return _dispRef
-            End Get
+        Public WriteOnly Property DisplayReference As String
             Set(value As String)
-                _dispRef = value
                 _maxR = -1 : _maxC = -1
                 If Not String.IsNullOrEmpty(value) Then
                     Dim a = value.Substring(value.LastIndexOf("!"c) + 1).Split(":"c)
@@ -143,27 +136,29 @@ Namespace SpreadsheetGear.Windows.Forms
             End Set
         End Property
 
-        Private ReadOnly Property Cur As Worksheet
-            Get
-                Return CType(_book.ActiveWorksheet, Worksheet)
-            End Get
-        End Property
+        Private Function Cur() As Worksheet
+            Return CType(_book.ActiveWorksheet, Worksheet)
+        End Function
 
-        Friend ReadOnly Property MaxRow As Integer
-            Get
-                Return If(_maxR >= 0, _maxR, Math.Max(ViewCore.LastRow(Cur) + 20, 100))
-            End Get
-        End Property
+        ''' <summary>Last row / column that can be shown: the display reference's, else the used area's and more.</summary>
+        Private Function MaxRow() As Integer
+            Dim r, c As Integer
+            Cur.UsedExtent(r, c)
+            Return If(_maxR >= 0, _maxR, Math.Max(r + 20, 100))
+        End Function
 
-        Friend ReadOnly Property MaxCol As Integer
-            Get
-                Return If(_maxC >= 0, _maxC, Math.Max(ViewCore.LastCol(Cur) + 5, 26))
-            End Get
-        End Property
+        Private Function MaxCol() As Integer
+            Dim r, c As Integer
+            Cur.UsedExtent(r, c)
+            Return If(_maxC >= 0, _maxC, Math.Max(c + 5, 26))
+        End Function
 
-        ''' <summary>r1, c1, r2, c2, active row, active column of the sheet's selection.</summary>
+        ''' <summary>r1, c1, r2, c2, active row, active column of the sheet's selection (the view's active cell, if
+        ''' inside it, else its top-left cell).</summary>
         Private Function Sel() As Integer()
-            Return ViewCore.GetSel(Cur)
+            Dim ws = Cur(), s = ws.Selection, ar = ws.ViewActiveRow, ac = ws.ViewActiveCol
+            If ar < s.R1 OrElse ar > s.R2 OrElse ac < s.C1 OrElse ac > s.C2 Then ar = s.R1 : ac = s.C1
+            Return {s.R1, s.C1, s.R2, s.C2, ar, ac}
         End Function
 
         Private Function SelKey() As String
@@ -171,7 +166,9 @@ Namespace SpreadsheetGear.Windows.Forms
         End Function
 
         Private Sub SetSel(r1 As Integer, c1 As Integer, r2 As Integer, c2 As Integer, ar As Integer, ac As Integer)
-            ViewCore.SetSel(Cur, Math.Min(r1, r2), Math.Min(c1, c2), Math.Max(r1, r2), Math.Max(c1, c2), ar, ac)
+            Dim ws = Cur()
+            ws.Cells(Math.Min(r1, r2), Math.Min(c1, c2), Math.Max(r1, r2), Math.Max(c1, c2)).Select()
+            ws.ViewActiveRow = ar : ws.ViewActiveCol = ac
             Invalidate()
         End Sub
 
@@ -186,7 +183,6 @@ Namespace SpreadsheetGear.Windows.Forms
             DoLayout()
             PlaceChildren()
             Invalidate()
-            If Bar IsNot Nothing Then Bar.RefreshBar()
         End Sub
 
         Protected Overrides Sub OnResize(e As EventArgs)
@@ -201,9 +197,7 @@ Namespace SpreadsheetGear.Windows.Forms
                 If TypeOf c Is FormulaBar Then CType(c, FormulaBar).View = Me
             Next
         End Sub
-#End Region
 
-#Region "Scrolling"
         Private Sub ScrollTo(r As Integer, c As Integer)
             Dim wi = Cur.WindowInfo, changed = False
             If r >= 0 AndAlso r <> wi.ActivePane.ScrollRow Then wi.ScrollRow = r : changed = True
@@ -254,9 +248,7 @@ Namespace SpreadsheetGear.Windows.Forms
             DoLayout()
             ScrollTo(Math.Max(_fr, Math.Min(MaxRow, _sr - Math.Sign(e.Delta) * 3)), -1)
         End Sub
-#End Region
 
-#Region "Keys and mouse"
         Protected Overrides Function IsInputKey(keyData As Keys) As Boolean
             Select Case keyData And Keys.KeyCode
                 Case Keys.Up, Keys.Down, Keys.Left, Keys.Right, Keys.Tab, Keys.Enter, Keys.PageUp, Keys.PageDown, Keys.Home
@@ -386,9 +378,7 @@ Namespace SpreadsheetGear.Windows.Forms
             MyBase.OnDoubleClick(e)
             BeginEdit(Nothing)
         End Sub
-#End Region
 
-#Region "Editing"
         ''' <summary>False (after ShowError and its box) when a locked cell of a protected sheet is in the area.</summary>
         Private Function CanChange(r1 As Integer, c1 As Integer, r2 As Integer, c2 As Integer) As Boolean
             Dim ws = Cur
@@ -441,7 +431,7 @@ Namespace SpreadsheetGear.Windows.Forms
 
         Private Sub EdKeyDown(sender As Object, e As KeyEventArgs)
             Select Case e.KeyCode
-                Case Keys.Enter, Keys.Tab
+                Case Keys.Enter, Keys.Tab, Keys.Up, Keys.Down
                     EndEdit(True)
                     MoveKey(e.KeyCode, e.Shift, False, True)
                 Case Keys.Escape
@@ -472,9 +462,7 @@ Namespace SpreadsheetGear.Windows.Forms
                 cell.Value = t
             End If
         End Sub
-#End Region
 
-#Region "Clipboard"
         Public Sub Copy()
             Dim s = Sel(), sb As New System.Text.StringBuilder, ws = Cur
             For r = s(0) To s(2)
@@ -543,9 +531,7 @@ Namespace SpreadsheetGear.Windows.Forms
             If rows > 1 OrElse cols > 1 Then SetSel(s(0), s(1), r2, c2, s(0), s(1))
             Refresh2()
         End Sub
-#End Region
 
-#Region "Drop-downs and editor placement"
         ''' <summary>One ComboBox per form-control drop-down of the sheet, at its place, showing its linked cell.</summary>
         Private Sub PlaceChildren()
             If _editing Then
@@ -553,7 +539,6 @@ Namespace SpreadsheetGear.Windows.Forms
                 If rb.S > 0 AndAlso cb.S > 0 Then _ed.SetBounds(CInt(cb.P) + 1, CInt(rb.P) + 1, CInt(cb.S) - 1, CInt(rb.S) - 1)
                 _ed.Font = ViewCore.CellFont(Cur, _edR, _edC, K, GraphicsUnit.Pixel)
             End If
-            _syncing = True
             Dim list = ViewCore.DropDowns(Cur), i = 0
             For Each dd In list
                 If i >= _combos.Count Then
@@ -563,11 +548,12 @@ Namespace SpreadsheetGear.Windows.Forms
                 End If
                 Dim box = _combos(i)
                 box.Tag = dd
-                box.Items.Clear()
-                box.Items.AddRange(dd.ListItems())
+                Dim items = dd.ListItems()
+                If Not items.SequenceEqual(box.Items.Cast(Of String)()) Then box.Items.Clear() : box.Items.AddRange(items)
                 box.MaxDropDownItems = Math.Max(1, dd.DropDownLines)
                 Dim idx = dd.Value - 1
-                box.SelectedIndex = If(idx < box.Items.Count, idx, -1)
+                If idx >= box.Items.Count Then idx = -1
+                If box.SelectedIndex <> idx Then box.SelectedIndex = idx
                 Dim x = MapX(dd.Left), y = MapY(dd.Top)
                 box.SetBounds(CInt(x), CInt(y), CInt(dd.Width * K), CInt(dd.Height * K))
                 box.Visible = dd.Visible AndAlso x >= _hx AndAlso y >= _hy
@@ -576,18 +562,15 @@ Namespace SpreadsheetGear.Windows.Forms
             While _combos.Count > i
                 Controls.Remove(_combos(i)) : _combos(i).Dispose() : _combos.RemoveAt(i)
             End While
-            _syncing = False
         End Sub
 
         ''' <summary>Writes the chosen item's number into the linked cell, then raises ShapeAction.</summary>
         Private Sub ComboCommitted(sender As Object, e As EventArgs)
-            If _syncing Then Return
             Dim box = CType(sender, ComboBox), dd = CType(box.Tag, SpreadsheetGear.Shapes.Shape)
             dd.Value = box.SelectedIndex + 1
             RaiseEvent ShapeAction(Me, New ShapeActionEventArgs(dd))
             Refresh2()
         End Sub
-#End Region
 
     End Class
 
