@@ -34,3 +34,50 @@ Public Module Behind
         File.Delete(plain)
     End Function
 End Module
+
+''' <summary>
+''' The program's windows, opened behind the licence check as NavScreen opens them.
+''' </summary>
+Public Module Program
+    ''' <summary>A fresh empty folder for a test's files.</summary>
+    Public Function NewFolder() As String
+        NewFolder = Path.Combine(Path.GetTempPath(), "kpi-" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(NewFolder)
+    End Function
+
+    ''' <summary>
+    ''' NavScreen's choice of a module, with no last file: the scorecard module's start-up timer
+    ''' offers New, which is answered with a new scorecard at scorecardPath (unless Nothing).
+    ''' </summary>
+    Public Function OpenModule(ByVal button As String, Optional ByVal scorecardPath As String = Nothing) As frmMain
+        Dialogs.Reset()
+        Assert.True(ReadSettingsAsMain())
+        MyAppInfo.LastFilePath = ""
+        gbScoreCardFilePath = Nothing
+        If scorecardPath IsNot Nothing Then Files.Enqueue(scorecardPath)
+        Dim nav As New NavScreen
+        nav.Show()
+        CType(nav.Controls(button), Button).PerformClick()
+        Dim main As frmMain = Application.OpenForms.OfType(Of frmMain).Last()
+        If scorecardPath IsNot Nothing Then
+            Assert.True(Pump(Function() gbScoreCardFilePath = scorecardPath AndAlso File.Exists(scorecardPath) AndAlso Files.Count = 0))
+            Pump(300)
+            Assert.Empty(Messages)
+        Else
+            Pump(500)
+        End If
+        Return main
+    End Function
+
+    ''' <summary>The scorecard module on a new scorecard made from the shipped template.</summary>
+    Public Function OpenNewScorecard() As frmMain
+        Return OpenModule("btnScorecard", Path.Combine(NewFolder(), "Test.rat"))
+    End Function
+
+    ''' <summary>Closes the main window without saving, as a user answering No.</summary>
+    Public Sub CloseProgram(ByVal main As frmMain)
+        IsScoreCardModified = False
+        main.Close()
+        Pump(200)
+    End Sub
+End Module

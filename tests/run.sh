@@ -3,8 +3,8 @@
 # folder, so that Application.StartupPath holds the program's own data files.
 set -euo pipefail
 cd "$(dirname "$0")/.."
-out="$PWD/out/tests"
-dotnet build tests/KPIScorecard.Tests.vbproj -c Release -o "$out" -nologo -v q
+out="${OUT:-$PWD/out/tests}"
+flock /tmp/kpi-build.lock dotnet build tests/KPIScorecard.Tests.vbproj -c Release -o "$out" -nologo -v q
 cp -r "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/." "$out/"
 cd "$out"
 MONO_IOMAP=all xvfb-run -a mono xunit.console.exe KPIScorecard.Tests.dll -parallel none "$@"
