@@ -94,9 +94,10 @@ Namespace Dundas.Charting.WinControl
             End Using
         End Sub
 
+        ''' <summary>Through a FileStream, so the program's Windows path (backslashes) is mapped under Mono.</summary>
         Public Sub SaveAsImage(fileName As String, format As ChartImageFormat)
-            Using bmp = Render()
-                bmp.Save(fileName, ImageFormat.Bmp)
+            Using f = File.Create(fileName)
+                SaveAsImage(f, format)
             End Using
         End Sub
 
