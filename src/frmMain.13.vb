@@ -117,6 +117,8 @@ Partial Public Class frmMain
             ' The ListView is never shown. It only holds the file name, size and creation time,
             ' and the sorter orders those rows.
             lv = New ListView
+            ' A ListView sorts only once it has a window handle; this one is never shown.
+            lv.CreateControl()
             lvw = New ListViewColumnSorter()
             lv.ListViewItemSorter = lvw
             lv.Sorting = SortOrder.Ascending
