@@ -57,9 +57,11 @@ Namespace SubSystems.TE
             End Try
         End Function
 
+        ''' <summary>Saves as RTF; a saved document is no longer modified.</summary>
         Public Function SaveTerFile(ByVal path As String) As Boolean
             Try
                 SaveFile(path, RichTextBoxStreamType.RichText)
+                _modified = False
                 Return True
             Catch ex As Exception When TypeOf ex Is IO.IOException OrElse TypeOf ex Is UnauthorizedAccessException
                 Return False
