@@ -56,17 +56,17 @@ Namespace SpreadsheetGear.Windows.Forms
         Friend Shared Sub DrawCells(g As Graphics, ws As Worksheet, rows As List(Of Band), cols As List(Of Band), k As Single,
                                     unit As GraphicsUnit, grid As Boolean, bw As Boolean)
             Dim book = ws.Book
+            If book.Dirty Then book.Eval.ClearAllCachedResultValues() : book.Dirty = False
             Using gp As New Pen(Color.FromArgb(208, 215, 229), 0)
                 For Each rb In rows
                     For Each cb In cols
                         Dim st = StyleOf(ws, rb.I, cb.I)
-                        If Not bw AndAlso st.FillPattern = SS.FillPattern.SolidForeground Then
-                            Dim fc = book.ToColor(st.FillForegroundColor)
-                            If Not fc.IsEmpty Then
-                                Using b As New SolidBrush(fc)
-                                    g.FillRectangle(b, cb.P, rb.P, cb.S, rb.S)
-                                End Using
-                            End If
+                        Dim fc = If(bw, Color.Empty, CondFill(ws, rb.I, cb.I))
+                        If fc.IsEmpty AndAlso Not bw AndAlso st.FillPattern = SS.FillPattern.SolidForeground Then fc = book.ToColor(st.FillForegroundColor)
+                        If Not fc.IsEmpty Then
+                            Using b As New SolidBrush(fc)
+                                g.FillRectangle(b, cb.P, rb.P, cb.S, rb.S)
+                            End Using
                         End If
                         If grid Then g.DrawRectangle(gp, cb.P, rb.P, cb.S, rb.S)
                     Next
@@ -109,6 +109,25 @@ Namespace SpreadsheetGear.Windows.Forms
                 Next
             Next
         End Sub
+
+        ''' <summary>Fill of the first formula rule of the sheet's conditional formats that holds for the cell, else Empty.</summary>
+        Private Shared Function CondFill(ws As Worksheet, r As Integer, c As Integer) As Color
+            Dim cf = ws.Sheet.SheetConditionalFormatting
+            For i = 0 To cf.NumConditionalFormattings - 1
+                Dim f = cf.GetConditionalFormattingAt(i)
+                For Each reg In f.GetFormattingRanges()
+                    If Not reg.IsInRange(r, c) Then Continue For
+                    For j = 0 To f.NumberOfRules - 1
+                        Dim rule = f.GetRule(j)
+                        If rule.ConditionType.Id <> SS.ConditionType.Formula.Id OrElse rule.PatternFormatting Is Nothing Then Continue For
+                        Dim fx = ws.Book.ShiftFormula(rule.Formula1, ws.Book.Book.GetSheetIndex(ws.Sheet), r - reg.FirstRow, c - reg.FirstColumn)
+                        Dim v = ws.Book.Eval.GetWorkbookEvaluator().Evaluate(fx, New NPOI.SS.Util.CellReference(ws.Name, r, c, False, False))
+                        If TypeOf v Is NPOI.SS.Formula.Eval.BoolEval AndAlso CType(v, NPOI.SS.Formula.Eval.BoolEval).BooleanValue Then Return ws.Book.ToColor(rule.PatternFormatting.FillBackgroundColor)
+                    Next
+                Next
+            Next
+            Return Color.Empty
+        End Function
 
         Private Shared Sub Edge(g As Graphics, book As Workbook, style As SS.BorderStyle, colour As Short, x1 As Single, y1 As Single,
                                 x2 As Single, y2 As Single, k As Single, bw As Boolean)
