@@ -50,8 +50,12 @@ Public Module Program
     ''' offers New, which is answered with a new scorecard at scorecardPath (unless Nothing).
     ''' </summary>
     Public Function OpenModule(ByVal button As String, Optional ByVal scorecardPath As String = Nothing) As frmMain
+        For Each leftOver As frmMain In Application.OpenForms.OfType(Of frmMain)().ToArray()
+            CloseProgram(leftOver)
+        Next
         Dialogs.Reset()
         Assert.True(ReadSettingsAsMain())
+        Piracy = New PiracyDotNET.Piracy
         MyAppInfo.LastFilePath = ""
         gbScoreCardFilePath = Nothing
         If scorecardPath IsNot Nothing Then Files.Enqueue(scorecardPath)

@@ -113,19 +113,7 @@ Public Module UserInput
     End Function
 End Module
 
-''' <summary>Closes the program after each test, also after a failed one, so the next test starts clean.</summary>
-Public MustInherit Class ScorecardTest
-    Implements IDisposable
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f In Application.OpenForms.OfType(Of frmMain)().ToArray()
-            CloseProgram(f)
-        Next
-    End Sub
-End Class
-
 Public Class DataTests
-    Inherits ScorecardTest
 
     <Fact>
     Public Sub ActualTypedOrDeletedGoesToHistory()

@@ -47,10 +47,20 @@ Public Module Dialogs
         Return Nothing
     End Function
 
+    ''' <summary>Mono shows a file dialog's form again for its next ShowDialog.</summary>
+    Private Sub Forget(ByVal sender As Object, ByVal e As EventArgs)
+        Dim f As Form = CType(sender, Form)
+        If Not f.Visible Then
+            Seen.Remove(f)
+            RemoveHandler f.VisibleChanged, AddressOf Forget
+        End If
+    End Sub
+
     Private Sub Ticker_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Ticker.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
             If Not f.Modal OrElse Not f.Visible OrElse Seen.Contains(f) Then Continue For
             Seen.Add(f)
+            AddHandler f.VisibleChanged, AddressOf Forget
             Dim text As Object = FieldOf(f, "msgbox_text")
             Dim owner As FileDialog = TryCast(FieldOf(f, "owner"), FileDialog)
             If text IsNot Nothing Then
@@ -69,7 +79,9 @@ Public Module Dialogs
                     CType(FieldOf(owner, "openSaveButton"), Button).PerformClick()
                 End If
             ElseIf Steps.Count > 0 Then
-                Steps.Dequeue()(f)
+                ' After this tick, so that the boxes a step brings up are answered too.
+                Dim [step] As Action(Of Form) = Steps.Dequeue()
+                f.BeginInvoke(New MethodInvoker(Sub() [step](f)))
             End If
         Next
     End Sub

@@ -125,7 +125,6 @@ Public Class ExportTests
 
     <Fact>
     Public Sub ProductRegistrationAsksTheLicenceWhichRefuses()
-        Piracy = New PiracyDotNET.Piracy ' as Main makes it before its check
         Assert.True(main.ProductRegistrationToolStripMenuItem.Available)
         main.ProductRegistrationToolStripMenuItem.PerformClick()
         Assert.True(main.ProductRegistrationToolStripMenuItem.Available)
@@ -156,7 +155,6 @@ Public Class ExportTests
         GenerateReport()
         Assert.Empty(Messages)
         Dim deck = Path.Combine(NewFolder(), "rep.ppt")
-        Dialogs.Reset() ' File > New showed this same save dialog, which the answerer has seen already
         Files.Enqueue(deck)
         main.ExportButton.PerformClick()
         Dim text = File.ReadAllText(deck)
@@ -176,7 +174,6 @@ Public Class ExportTests
         Click(main.ExportCheckedListBox)
         Assert.Empty(Messages)
         Dim book = Path.Combine(NewFolder(), "rep.xls")
-        Dialogs.Reset() ' as for PowerPoint
         Files.Enqueue(book)
         ' The file is then opened through the shell, which fails under Mono (see the Help PDFs).
         Dim e = Record.Exception(Sub() main.ExportButton.PerformClick())

@@ -27,7 +27,6 @@ Public Class FileTests
         Dim first As String = gbScoreCardFilePath
         Dim copy As String = Fresh("Copy")
         main.TrafficFlagsToolStripButton.PerformClick()
-        Dialogs.Reset() ' Mono reuses a file dialog's form, which Dialogs answers once until reset
         Files.Enqueue(copy)
         main.SaveAsToolStripMenuItem.PerformClick()
         Assert.Equal(copy, gbScoreCardFilePath)
@@ -118,7 +117,6 @@ Public Class FileTests
         Try
             Dim main As frmMain = OpenNewScorecard()
             For i As Integer = 2 To 5
-                Dialogs.Reset() ' see SaveAsWritesTheNewFileAndGoesOnWithIt
                 Files.Enqueue(Path.Combine(NewFolder(), "Test.rat"))
                 main.NewToolStripMenuItem.PerformClick()
             Next

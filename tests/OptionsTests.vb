@@ -1,16 +1,4 @@
-''' <summary>Closes the program after each test, also when an assertion failed.</summary>
-Public MustInherit Class ClosesProgramAfterEach
-    Implements IDisposable
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        For Each main As frmMain In Application.OpenForms.OfType(Of frmMain)().ToArray()
-            CloseProgram(main)
-        Next
-    End Sub
-End Class
-
 Public Class OptionsTests
-    Inherits ClosesProgramAfterEach
 
     ''' <summary>Opens Tools > Options through a menu item; user edits and presses OK; Cancel closes what OK left open.</summary>
     Private Shared Sub Options(ByVal item As ToolStripMenuItem, ByVal user As Action(Of frmOptions))

@@ -1,11 +1,9 @@
 Public Class SetupTests
-    Inherits ScorecardTest
 
     <Fact>
     Public Sub NewScorecardOpensThisMonthWithChartsAndEveryView()
         Dim main As frmMain = OpenNewScorecard()
         Dim second As String = Path.Combine(NewFolder(), "Second.rat")
-        Dialogs.Reset() ' the ticker answers a form once; the save dialog's form comes again
         Files.Enqueue(second)
         main.NewToolStripMenuItem.PerformClick()
         Assert.Equal(second, gbScoreCardFilePath)

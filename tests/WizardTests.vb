@@ -1,7 +1,6 @@
 Imports System.Globalization
 
 Public Class WizardTests
-    Inherits ClosesProgramAfterEach
 
     ''' <summary>Runs a user's steps in a wizard once the answering tick has returned (so it can answer the wizard's boxes and dialogs).</summary>
     Private Shared Sub Wizard(Of T As Form)(ByVal item As ToolStripMenuItem, ByVal user As Action(Of T))
