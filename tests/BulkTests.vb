@@ -2,10 +2,6 @@ Imports Dundas.Charting.WinControl
 
 Public Class BulkTests
 
-    Private Shared Function Sheet(ByVal main As frmMain, ByVal name As String) As SpreadsheetGear.IWorksheet
-        Return main.WorkbookView1.ActiveWorkbook.Worksheets(name)
-    End Function
-
     ''' <summary>Issue 7: the data view's charts and gauge carry the scorecard's values, and follow an entry.</summary>
     <Fact>
     Public Sub DataViewChartsAndGaugeShowTheScorecardAndFollowAnEntry()
