@@ -78,6 +78,11 @@ Public Module Program
         Return OpenModule("btnScorecard", Path.Combine(NewFolder(), "Test.rat"))
     End Function
 
+    ''' <summary>A mouse click on a control that has no PerformClick (a bar's title, a list box).</summary>
+    Public Sub ClickControl(ByVal c As Control)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+    End Sub
+
     ''' <summary>Closes the main window without saving, as a user answering No.</summary>
     Public Sub CloseProgram(ByVal main As frmMain)
         IsScoreCardModified = False

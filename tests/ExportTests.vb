@@ -17,11 +17,6 @@ Public Class ExportTests
         Return main.WorkbookView1.ActiveWorkbook.Worksheets(name)
     End Function
 
-    ''' <summary>A mouse click on a control that has no PerformClick (a list box item).</summary>
-    Private Shared Sub Click(ByVal c As Control)
-        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
-    End Sub
-
     ''' <summary>Pastes text from another program into a cell of the shown sheet.</summary>
     Private Sub PasteInto(ByVal cell As String, ByVal text As String)
         Clipboard.SetText(text)
@@ -171,7 +166,7 @@ Public Class ExportTests
     Public Sub ReportExportsToExcel()
         GenerateReport()
         main.ExportCheckedListBox.SelectedIndex = 1
-        Click(main.ExportCheckedListBox)
+        ClickControl(main.ExportCheckedListBox)
         Assert.Empty(Messages)
         Dim book = Path.Combine(NewFolder(), "rep.xls")
         Files.Enqueue(book)

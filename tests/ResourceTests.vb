@@ -51,11 +51,6 @@ Public Class ResourceTests
         Return b.ArrButtonWithStyle(Array.FindIndex(b.ArrButtonLabel, Function(l) l.Text = caption))
     End Function
 
-    ''' <summary>A mouse click on a control that has no PerformClick (a bar's title).</summary>
-    Private Shared Sub Click(ByVal c As Control)
-        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
-    End Sub
-
     ''' <summary>The viewer ResPanel shows, by the Tag the program gives it.</summary>
     Private Function Shown() As Control
         Return main.ResPanel.Controls.Cast(Of Control).Single(Function(c) c.Visible)
@@ -72,7 +67,7 @@ Public Class ResourceTests
         Assert.Equal({"Guide"}, Bar("Templates").ArrButtonLabel.Select(Function(l) l.Text))
         Assert.Equal({"Intro", "Plan"}, Bar("Lessons").ArrButtonLabel.Select(Function(l) l.Text).OrderBy(Function(t) t))
 
-        Click(Bar("Lessons").TitleBar)
+        ClickControl(Bar("Lessons").TitleBar)
         Assert.Equal(Color.White, Bar("Lessons").TitleBar.ForeColor)
         Assert.True(Bar("Lessons").Height > Bar("Templates").Height)
 
