@@ -710,10 +710,9 @@ Partial Public Class frmMain
                 End If
 
             ElseIf ResPanel.Visible AndAlso ResPanel.Controls.Count > 0 Then
-                Dim resControl As Control = Tern1
                 ' Only while the notes editor is the shown child; the editor is then refreshed to
                 ' redraw the cut.
-                If resControl.Visible Then
+                If Tern1.Visible Then
                     Tern1.TerCommand(628)
                     Tern1.Refresh()
                 End If

@@ -45,8 +45,7 @@ Partial Public Class frmMain
                 If ResPanel.Visible Then
                     If ResPanel.Controls.Count > 0 Then
                         ' Only while the notes editor is the shown child of ResPanel.
-                        Dim c As Control = Tern1
-                        If c.Visible Then
+                        If Tern1.Visible Then
                             Tern1.TerCommand(629)
                         End If
                     End If
@@ -90,8 +89,7 @@ Partial Public Class frmMain
             Else
                 If ResPanel.Visible Then
                     If ResPanel.Controls.Count > 0 Then
-                        Dim c As Control = Tern1
-                        If c.Visible Then
+                        If Tern1.Visible Then
                             Tern1.TerCommand(630)
                         End If
                     End If

@@ -23,7 +23,7 @@ Public Class BulkTests
         Dim before As Double = gauge.Value
 
         sc.Cells("B4").Select()
-        Hand.TypeIn(main.WorkbookView1, "900")
+        Type(main.WorkbookView1, "900")
         Assert.Equal(900.0, Hand.Values(main.Chart2, "Series1")(Today.Month - 1))
         Assert.NotEqual(percent, sales(main.Chart5))
         Assert.NotEqual(before, gauge.Value)
@@ -66,7 +66,7 @@ Public Class BulkTests
         main.BulkToolStripButton.PerformClick()
         Dim hd As SpreadsheetGear.IWorksheet = main.WorkbookView1.ActiveWorksheet
         hd.Cells(11 + 4 * Hand.ThisPeriod, 5).Select()
-        Hand.TypeIn(main.WorkbookView1, "4321")
+        Type(main.WorkbookView1, "4321")
         Assert.Equal(4321.0, hd.Cells(11 + 4 * Hand.ThisPeriod, 5).Value)
         Assert.True(IsScoreCardModified)
 

@@ -170,7 +170,7 @@ Public Class DataTests
         NameKpis(main, "Sales", "Margin")
         TypeAt(v, 4, 1, "50")
         Pick(v, "KPICombo", 1)
-        Dim points = CType(GetType(Global.Dundas.Charting.WinControl.DataPointCollection).GetField("List", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(main.Chart2.Series("Series1").Points), List(Of KeyValuePair(Of String, Double)))
+        Dim points = Hand.Points(main.Chart2, "Series1")
         Assert.Equal(Now.ToString("MMM-yy"), points.Last().Key)
         Assert.Equal(50.0, points.Last().Value)
         Assert.Empty(Messages)
@@ -267,13 +267,11 @@ Public Class DataTests
     <Fact>
     Public Sub FinancialYearMayStartInJanuary()
         Dim main As frmMain = OpenNewScorecard()
-        Steps.Enqueue(Sub(f)
-                          Dim d = CType(f, frmOptions)
-                          d.FYMonthComboBox.SelectedItem = "January"
-                          d.btnOK.PerformClick()
-                          If f.Visible Then f.Close()
-                      End Sub)
-        main.FYHDTermToolStripMenuItem.PerformClick()
+        UseDialog(Of frmOptions)(main.FYHDTermToolStripMenuItem,
+            Sub(d)
+                d.FYMonthComboBox.SelectedItem = "January"
+                d.btnOK.PerformClick()
+            End Sub)
         main.DataToolStripButton.PerformClick()
         Assert.StartsWith("Financial year starts January ", Sheet(main, "ScorecardCurrent").Cells(45, 0).Text)
         Assert.Empty(Messages)

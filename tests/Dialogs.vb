@@ -37,6 +37,17 @@ Public Module Dialogs
         Pump(Function() False, milliseconds)
     End Sub
 
+    ''' <summary>Clicks item; the dialog it opens gets the user's steps and is closed if they leave it open.</summary>
+    Public Sub UseDialog(Of T As Form)(ByVal item As ToolStripItem, ByVal user As Action(Of T))
+        Steps.Enqueue(Sub(f)
+                          Dim closing As Boolean
+                          AddHandler f.FormClosing, Sub() closing = True
+                          user(CType(f, T))
+                          If Not closing Then f.Close()
+                      End Sub)
+        item.PerformClick()
+    End Sub
+
     Private Function FieldOf(ByVal target As Object, ByVal name As String) As Object
         Dim t As Type = target.GetType()
         Do Until t Is Nothing

@@ -13,10 +13,6 @@ Public Class ExportTests
         CloseProgram(main)
     End Sub
 
-    Private Function Sheet(ByVal name As String) As IWorksheet
-        Return main.WorkbookView1.ActiveWorkbook.Worksheets(name)
-    End Function
-
     ''' <summary>Pastes text from another program into a cell of the shown sheet.</summary>
     Private Sub PasteInto(ByVal cell As String, ByVal text As String)
         Clipboard.SetText(text)
@@ -51,7 +47,7 @@ Public Class ExportTests
 
     <Fact>
     Public Sub CutCopyPasteUpdateTheStoredMonth()
-        Dim hd = Sheet("HistoricalData"), row = CInt(hd.Cells("E4").Value) - 1
+        Dim hd = Sheet(main, "HistoricalData"), row = CInt(hd.Cells("E4").Value) - 1
         PasteInto("B5", "42")
         Assert.Equal(42.0, hd.Cells(row, 6).Value)
         main.CopyToolStripMenuItem.PerformClick()
@@ -73,7 +69,7 @@ Public Class ExportTests
         main.CutToolStripMenuItem.PerformClick()
         main.SetupToolStripMenuItem.PerformClick()
         PasteInto("B3", "Sales")
-        Assert.Equal("Sales", Sheet("ScorecardCurrent").Cells("A4").Text)
+        Assert.Equal("Sales", Sheet(main, "ScorecardCurrent").Cells("A4").Text)
         main.CutToolStripMenuItem.PerformClick()
         main.WorkbookView1.ActiveWorksheet.Cells("C4").Select()
         main.CopyToolStripMenuItem.PerformClick()
@@ -91,10 +87,10 @@ Public Class ExportTests
         Assert.Equal("Turn Off", main.OnOffToolStripMenuItem.Text)
         main.OnOffToolStripMenuItem.PerformClick()
         Assert.Equal("Turn On", main.OnOffToolStripMenuItem.Text)
-        Assert.All(names, Sub(n) Assert.False(Sheet(n).ProtectContents))
+        Assert.All(names, Sub(n) Assert.False(Sheet(main, n).ProtectContents))
         main.OnOffToolStripMenuItem.PerformClick()
         Assert.Equal("Turn Off", main.OnOffToolStripMenuItem.Text)
-        Assert.All(names, Sub(n) Assert.True(Sheet(n).ProtectContents))
+        Assert.All(names, Sub(n) Assert.True(Sheet(main, n).ProtectContents))
     End Sub
 
     ''' <summary>

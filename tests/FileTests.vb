@@ -76,8 +76,7 @@ Public Class FileTests
                           Dim list As frmBackUpFileList = CType(f, frmBackUpFileList)
                           list.BkFileListView.Items(0).Selected = False
                           list.BkFileListView.Items(1).Selected = True
-                          ' OK asks for confirmation: click it after this step, so the question is answered.
-                          list.BeginInvoke(New MethodInvoker(AddressOf list.btnOK.PerformClick))
+                          list.btnOK.PerformClick()
                       End Sub)
         Answers.Enqueue(DialogResult.Yes)
         main.RestoreScoreCardToolStripMenuItem.PerformClick()

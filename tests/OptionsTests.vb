@@ -1,33 +1,13 @@
 Public Class OptionsTests
 
-    ''' <summary>Opens Tools > Options through a menu item; user edits and presses OK; Cancel closes what OK left open.</summary>
-    Private Shared Sub Options(ByVal item As ToolStripMenuItem, ByVal user As Action(Of frmOptions))
-        ' Runs after the answering tick returns, so that tick can answer the boxes OK raises.
-        Steps.Enqueue(Sub(f As Form) f.BeginInvoke(New MethodInvoker(
-                          Sub()
-                              Dim o As frmOptions = CType(f, frmOptions), closing As Boolean
-                              AddHandler o.FormClosing, Sub() closing = True
-                              user(o)
-                              If Not closing Then o.btnCancel.PerformClick()
-                          End Sub)))
-        item.PerformClick()
-    End Sub
-
     Private Shared Function Cell(ByVal main As frmMain, ByVal sheet As String, ByVal address As String) As Object
         Return main.WorkbookView1.ActiveWorkbook.Worksheets(sheet).Cells(address).Value
     End Function
 
-    ''' <summary>Names KPIs in the Setup sheet's column B, as a user does in the Setup view.</summary>
-    Friend Shared Sub NameKPIs(ByVal main As frmMain, ByVal ParamArray names As String())
-        For i As Integer = 0 To names.Length - 1
-            main.WorkbookView1.ActiveWorkbook.Worksheets("Setup").Cells(2 + i, 1).Value = names(i)
-        Next
-    End Sub
-
     <Fact>
     Public Sub TerminologyRenamesActualAndRelabelsTheCombos()
         Dim main As frmMain = OpenNewScorecard()
-        Options(main.TerminologyToolStripMenuItem,
+        UseDialog(Of frmOptions)(main.TerminologyToolStripMenuItem,
             Sub(o)
                 o.CompanyNameTextBox.Text = "Acme"
                 o.ActualTextBox.Text = " Achieved "
@@ -45,7 +25,7 @@ Public Class OptionsTests
     <Fact>
     Public Sub OkRefusesABlankCompanyNameOrTermButKeepsWhatWasSavedBefore()
         Dim main As frmMain = OpenNewScorecard()
-        Options(main.TerminologyToolStripMenuItem,
+        UseDialog(Of frmOptions)(main.TerminologyToolStripMenuItem,
             Sub(o)
                 o.CompanyNameTextBox.Text = " "
                 o.btnOK.PerformClick()
@@ -67,7 +47,7 @@ Public Class OptionsTests
     <Fact>
     Public Sub HeadingsAreWrittenToTheDataSheet()
         Dim main As frmMain = OpenNewScorecard()
-        Options(main.HeadingsToolStripMenuItem,
+        UseDialog(Of frmOptions)(main.HeadingsToolStripMenuItem,
             Sub(o)
                 o.CommentTextBox1.Text = "Commentary"
                 o.CommentTextBox6.Text = "When"
@@ -82,7 +62,7 @@ Public Class OptionsTests
     <Fact>
     Public Sub FinancialYearAndVarianceAreSavedWithTheYearTable()
         Dim main As frmMain = OpenNewScorecard()
-        Options(main.FYHDTermToolStripMenuItem,
+        UseDialog(Of frmOptions)(main.FYHDTermToolStripMenuItem,
             Sub(o)
                 o.FYMonthComboBox.SelectedItem = "April"
                 o.VarianceComboBox.SelectedIndex = 1
@@ -119,7 +99,7 @@ Public Class OptionsTests
                 o.FYMonthComboBox.SelectedItem = "July"
             End Sub}
         For Each edit As Action(Of frmOptions) In cases
-            Options(main.FYHDTermToolStripMenuItem,
+            UseDialog(Of frmOptions)(main.FYHDTermToolStripMenuItem,
                 Sub(o)
                     edit(o)
                     o.btnOK.PerformClick()
@@ -137,8 +117,8 @@ Public Class OptionsTests
     <Fact>
     Public Sub CustomWeightsAreSaved()
         Dim main As frmMain = OpenNewScorecard()
-        NameKPIs(main, "Sales", "Margin", "Staff")
-        Options(main.ScoreWeightToolStripMenuItem,
+        NameKpis(main, "Sales", "Margin", "Staff")
+        UseDialog(Of frmOptions)(main.ScoreWeightToolStripMenuItem,
             Sub(o)
                 o.UseDefaultCheckBox.Checked = False
                 Dim boxes = o.ScrWPanel.Controls.OfType(Of TextBox)().ToArray()
@@ -153,9 +133,9 @@ Public Class OptionsTests
     <Fact>
     Public Sub WeightsMustBeNumbersTotallingOneHundred()
         Dim main As frmMain = OpenNewScorecard()
-        NameKPIs(main, "Sales", "Margin", "Staff")
+        NameKpis(main, "Sales", "Margin", "Staff")
         Dim cleared As String = Nothing, total As String = Nothing, red As Boolean
-        Options(main.ScoreWeightToolStripMenuItem,
+        UseDialog(Of frmOptions)(main.ScoreWeightToolStripMenuItem,
             Sub(o)
                 o.UseDefaultCheckBox.Checked = False
                 Dim boxes = o.ScrWPanel.Controls.OfType(Of TextBox)().ToArray()
@@ -176,7 +156,7 @@ Public Class OptionsTests
     Public Sub ColourScaleIsSavedAsFractions()
         Dim main As frmMain = OpenNewScorecard()
         Dim mirror As String = Nothing
-        Options(main.ColorScaleToolStripMenuItem,
+        UseDialog(Of frmOptions)(main.ColorScaleToolStripMenuItem,
             Sub(o)
                 o.GreenGTTextBox.Text = "95"
                 mirror = o.YellowLTTextBox.Text
@@ -193,7 +173,7 @@ Public Class OptionsTests
     Public Sub YellowAboveGreenOrBelowZeroIsWarnedAndRefused()
         Dim main As frmMain = OpenNewScorecard()
         Dim warnings As New List(Of String)
-        Options(main.ColorScaleToolStripMenuItem,
+        UseDialog(Of frmOptions)(main.ColorScaleToolStripMenuItem,
             Sub(o)
                 o.GreenGTTextBox.Text = "120" : warnings.Add(o.WarningLabel.Text)
                 o.GreenGTTextBox.Text = "95"

@@ -23,15 +23,6 @@ Friend NotInheritable Class Hand
         Click(list, r.X + 30, r.Y + r.Height \ 2)
     End Sub
 
-    ''' <summary>Types text into the view's selected cell and presses Enter.</summary>
-    Public Shared Sub TypeIn(ByVal view As Control, ByVal text As String)
-        For Each ch As Char In text & vbCr
-            Dim target As Control = If(view.Controls.OfType(Of TextBox).FirstOrDefault(Function(t) t.Visible), view)
-            If ch = vbCr Then Send(target, &H100, Keys.Enter) Else Send(target, &H102, AscW(ch))
-        Next
-        Pump(200)
-    End Sub
-
     Public Shared Function Points(ByVal chart As Chart, ByVal series As String) As List(Of KeyValuePair(Of String, Double))
         Dim p As Object = chart.Series(series).Points
         Return CType(p.GetType().GetField("List", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(p), List(Of KeyValuePair(Of String, Double)))
@@ -185,12 +176,10 @@ Public Class ReportTests
                           seen = dlg.TabControl1.TabPages(0).Title
                           dlg.HeaderTextBox.Text = "Q3 Review"
                           dlg.TopMarginTextBox.Text = "abc"
-                          dlg.BeginInvoke(Sub()
-                                              dlg.btnOK.PerformClick()
-                                              seen &= "|" & dlg.Visible
-                                              dlg.TopMarginTextBox.Text = "100"
-                                              dlg.btnOK.PerformClick()
-                                          End Sub)
+                          dlg.btnOK.PerformClick()
+                          seen &= "|" & dlg.Visible
+                          dlg.TopMarginTextBox.Text = "100"
+                          dlg.btnOK.PerformClick()
                       End Sub)
         main.PageSetupToolStripMenuItem.PerformClick()
 

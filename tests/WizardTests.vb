@@ -2,20 +2,10 @@ Imports System.Globalization
 
 Public Class WizardTests
 
-    ''' <summary>Runs a user's steps in a wizard once the answering tick has returned (so it can answer the wizard's boxes and dialogs).</summary>
-    Private Shared Sub Wizard(Of T As Form)(ByVal item As ToolStripMenuItem, ByVal user As Action(Of T))
-        Steps.Enqueue(Sub(f As Form) f.BeginInvoke(New MethodInvoker(
-                          Sub()
-                              user(CType(f, T))
-                              If f.Visible Then f.Close()
-                          End Sub)))
-        item.PerformClick()
-    End Sub
-
     ''' <summary>File > Export Data: every KPI (Select All), periods first..last, the chosen rows, saved to xls.</summary>
     Private Shared Sub Export(ByVal main As frmMain, ByVal first As Integer, ByVal last As Integer, ByVal xls As String)
         Files.Enqueue(xls)
-        Wizard(Of frmExportWiz)(main.ExportBulkDataToolStripMenuItem,
+        UseDialog(Of frmExportWiz)(main.ExportBulkDataToolStripMenuItem,
             Sub(w)
                 w.btnNext.PerformClick() : w.btnNext.PerformClick()
                 w.StartPeriodComboBox.SelectedIndex = first : w.EndPeriodComboBox.SelectedIndex = last
@@ -34,7 +24,7 @@ Public Class WizardTests
     ''' <summary>A scorecard with KPIs Sales and Margin and a few figures: Sales Jan-25 100/120, Margin Mar-25 actual 7.</summary>
     Private Shared Function ScorecardWithFigures() As frmMain
         Dim main As frmMain = OpenNewScorecard()
-        OptionsTests.NameKPIs(main, "Sales", "Margin")
+        NameKpis(main, "Sales", "Margin")
         History(main)(11, 5).Value = 100 : History(main)(12, 5).Value = 120 : History(main)(19, 6).Value = 7
         Return main
     End Function
@@ -74,7 +64,7 @@ Public Class WizardTests
     Public Sub ExportNeedsAFigureTypeAndAFileAndKeepsThePeriodsInOrder()
         Dim main As frmMain = ScorecardWithFigures()
         Dim start As Integer, stayed As Boolean, finished As Boolean
-        Wizard(Of frmExportWiz)(main.ExportBulkDataToolStripMenuItem,
+        UseDialog(Of frmExportWiz)(main.ExportBulkDataToolStripMenuItem,
             Sub(w)
                 w.btnNext.PerformClick() : w.btnNext.PerformClick()
                 w.EndPeriodComboBox.SelectedIndex = 1 : w.StartPeriodComboBox.SelectedIndex = 3
@@ -105,7 +95,7 @@ Public Class WizardTests
                 book.Save()
                 Messages.Clear()
                 IsScoreCardModified = False
-                Wizard(Of frmImportWiz)(main.ImportBulkDataToolStripMenuItem, Sub(w) w.btnOK.PerformClick())
+                UseDialog(Of frmImportWiz)(main.ImportBulkDataToolStripMenuItem, Sub(w) w.btnOK.PerformClick())
                 Assert.Equal({"Imported successfully!"}, Messages)
                 Assert.Equal({100.0, 120.0, 150.0, 7.0, 9.0}, {History(main)(11, 5), History(main)(12, 5), History(main)(15, 5), History(main)(19, 6), History(main)(20, 6)}.Select(Function(c) CDbl(c.Value)))
                 Assert.True(IsScoreCardModified)
@@ -122,7 +112,7 @@ Public Class WizardTests
         book.SaveAs(other, SpreadsheetGear.FileFormat.Excel8)
         Files.Enqueue(other)
         IsScoreCardModified = False
-        Wizard(Of frmImportWiz)(main.ImportBulkDataToolStripMenuItem,
+        UseDialog(Of frmImportWiz)(main.ImportBulkDataToolStripMenuItem,
             Sub(w)
                 w.btnOK.PerformClick()
                 w.btnBrowse.PerformClick()
