@@ -15,7 +15,6 @@ Namespace Crownwood.DotNetMagic.Common
 
     Public Enum LayoutDirection
         Vertical
-        Horizontal
     End Enum
 End Namespace
 
@@ -166,22 +165,17 @@ Namespace Crownwood.DotNetMagic.Controls
 
         Public InactiveBackColor, InactiveTextBackColor, InactiveTextColor As Color
         Public SelectBackColor, SelectTextBackColor, SelectTextColor As Color
-        Private ReadOnly _control As System.Windows.Forms.Control
 
         Public Sub New()
         End Sub
 
         Public Sub New(title As String, control As System.Windows.Forms.Control)
             Text = title
-            _control = control
+            _Control = control
         End Sub
 
         ''' <summary>The control shown by a TabbedGroups leaf for this page.</summary>
         Public ReadOnly Property Control As System.Windows.Forms.Control
-            Get
-                Return _control
-            End Get
-        End Property
 
         Public Property Title As String
             Get
@@ -192,20 +186,13 @@ Namespace Crownwood.DotNetMagic.Controls
             End Set
         End Property
 
-        Public Property ToolTip As String
-            Get
-                Return ToolTipText
-            End Get
+        Public WriteOnly Property ToolTip As String
             Set(value As String)
                 ToolTipText = value
             End Set
         End Property
 
-        Public Property Selected As Boolean
-            Get
-                Dim tc = TryCast(Parent, System.Windows.Forms.TabControl)
-                Return tc IsNot Nothing AndAlso tc.SelectedTab Is Me
-            End Get
+        Public WriteOnly Property Selected As Boolean
             Set(value As Boolean)
                 Dim tc = TryCast(Parent, System.Windows.Forms.TabControl)
                 If value AndAlso tc IsNot Nothing Then tc.SelectedTab = Me

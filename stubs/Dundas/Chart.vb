@@ -8,15 +8,15 @@ Imports System.IO
 
 Namespace Dundas.Charting.WinControl
 
-    Public Enum GradientType : None : TopBottom : DiagonalLeft : End Enum
-    Public Enum ChartDashStyle : NotSet : Solid : Dot : Dash : End Enum
-    Public Enum ChartColorPalette : None : Misty : BrightPastel : Dundas : End Enum
-    Public Enum AntiAliasing : None : Graphics : End Enum
-    Public Enum MarkerStyle : None : Circle : End Enum
-    Public Enum LightStyle : None : Realistic : End Enum
+    Public Enum GradientType : TopBottom : DiagonalLeft : End Enum
+    Public Enum ChartDashStyle : Solid : Dot : Dash : End Enum
+    Public Enum ChartColorPalette : Misty : BrightPastel : Dundas : End Enum
+    Public Enum AntiAliasing : Graphics : End Enum
+    Public Enum MarkerStyle : Circle : End Enum
+    Public Enum LightStyle : Realistic : End Enum
     Public Enum DateTimeIntervalType : Auto : End Enum
-    Public Enum BorderSkinStyle : None : Emboss : End Enum
-    Public Enum LegendDocking : Right : Bottom : End Enum
+    Public Enum BorderSkinStyle : Emboss : End Enum
+    Public Enum LegendDocking : Bottom : End Enum
     Public Enum ChartImageFormat : Bmp : End Enum
     Public Enum SeriesChartType : Column : Line : Area : End Enum
 
@@ -49,9 +49,41 @@ Namespace Dundas.Charting.WinControl
         End Property
     End Class
 
-    Public Class Chart
+    ''' <summary>Base of Chart and GaugeContainer: Draw paints the control, on screen and into a BMP.</summary>
+    Public MustInherit Class DrawnControl
         Inherits Control
         Implements ISupportInitialize
+
+        Public Sub New()
+            SetStyle(ControlStyles.UserPaint Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or
+                     ControlStyles.ResizeRedraw, True)
+        End Sub
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
+
+        Protected Sub SaveBmp(stream As Stream)
+            Using bmp As New Bitmap(Math.Max(1, Width), Math.Max(1, Height), PixelFormat.Format24bppRgb)
+                Using g = Graphics.FromImage(bmp)
+                    Draw(g, bmp.Width, bmp.Height)
+                End Using
+                bmp.Save(stream, ImageFormat.Bmp)
+            End Using
+        End Sub
+
+        Protected Overrides Sub OnPaint(e As PaintEventArgs)
+            Draw(e.Graphics, Width, Height)
+        End Sub
+
+        ''' <summary>Draws the whole control into a w by h area at the origin of g.</summary>
+        Protected MustOverride Sub Draw(g As Graphics, w As Integer, h As Integer)
+    End Class
+
+    Public Class Chart
+        Inherits DrawnControl
 
         Private Shared ReadOnly PaletteColors As Color() = {Color.FromArgb(65, 140, 240), Color.FromArgb(252, 180, 65),
             Color.FromArgb(224, 64, 10), Color.FromArgb(5, 100, 146), Color.FromArgb(191, 191, 191)}
@@ -72,8 +104,7 @@ Namespace Dundas.Charting.WinControl
 
         Public Sub New()
             Legends.Add("Default")
-            SetStyle(ControlStyles.UserPaint Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or
-                     ControlStyles.ResizeRedraw Or ControlStyles.SupportsTransparentBackColor, True)
+            SetStyle(ControlStyles.SupportsTransparentBackColor, True)
         End Sub
 
         Protected Overrides ReadOnly Property DefaultSize As Size
@@ -82,16 +113,8 @@ Namespace Dundas.Charting.WinControl
             End Get
         End Property
 
-        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
-        End Sub
-
-        Public Sub EndInit() Implements ISupportInitialize.EndInit
-        End Sub
-
         Public Sub SaveAsImage(stream As Stream, format As ChartImageFormat)
-            Using bmp = Render()
-                bmp.Save(stream, ImageFormat.Bmp)
-            End Using
+            SaveBmp(stream)
         End Sub
 
         ''' <summary>Through a FileStream, so the program's Windows path (backslashes) is mapped under Mono.</summary>
@@ -101,20 +124,7 @@ Namespace Dundas.Charting.WinControl
             End Using
         End Sub
 
-        Private Function Render() As Bitmap
-            Dim bmp As New Bitmap(Math.Max(1, Width), Math.Max(1, Height), PixelFormat.Format24bppRgb)
-            Using g = Graphics.FromImage(bmp)
-                Draw(g, bmp.Width, bmp.Height)
-            End Using
-            Return bmp
-        End Function
-
-        Protected Overrides Sub OnPaint(e As PaintEventArgs)
-            Draw(e.Graphics, Width, Height)
-        End Sub
-
-        ''' <summary>Draws the whole chart into a w by h area at the origin of g.</summary>
-        Private Sub Draw(g As Graphics, w As Integer, h As Integer)
+        Protected Overrides Sub Draw(g As Graphics, w As Integer, h As Integer)
             g.SmoothingMode = SmoothingMode.AntiAlias
             g.Clear(If(BackColor.A = 0, Color.White, BackColor))
             If BorderLineWidth > 0 AndAlso Not BorderLineColor.IsEmpty Then
@@ -318,7 +328,7 @@ Namespace Dundas.Charting.WinControl
     End Class
 
     Public Class Grid
-        Public Property Enabled As Boolean = True
+        Public Property Enabled As Boolean
         Public Property LineColor As Color
         Public Property LineStyle As ChartDashStyle
         Public Property Interval As Double
@@ -360,8 +370,6 @@ Namespace Dundas.Charting.WinControl
 
     Public Class Series
         Inherits NamedElement
-        Private _type As SeriesChartType
-
         Public Property ChartType As String = "Column"
         Public Property CustomAttributes As String
         Public Property LegendText As String
@@ -375,12 +383,8 @@ Namespace Dundas.Charting.WinControl
         Public Property Font As Font
         Public ReadOnly Property Points As New DataPointCollection
 
-        Public Property [Type] As SeriesChartType
-            Get
-                Return _type
-            End Get
+        Public WriteOnly Property [Type] As SeriesChartType
             Set(value As SeriesChartType)
-                _type = value
                 ChartType = value.ToString()
             End Set
         End Property

@@ -1,8 +1,6 @@
 ' Stand-in for the Dundas Gauge for Windows Forms library (Dundas.Gauges.WinControl), written from the
 ' program's call sites. A container paints its linear gauges (scale and bar pointer at its value) and
 ' SaveAsImage writes that same drawing as a BMP at the control's size, also off-screen.
-Imports System.ComponentModel
-Imports System.Drawing.Imaging
 Imports System.IO
 Imports Dundas.Charting.WinControl
 
@@ -18,8 +16,7 @@ Namespace Dundas.Gauges.WinControl
     Public Enum GaugeImageFormat : Bmp : End Enum
 
     Public Class GaugeContainer
-        Inherits Control
-        Implements ISupportInitialize
+        Inherits DrawnControl
 
         Public Property AutoLayout As Boolean
         Public Property InternalBackgroundPaint As Boolean
@@ -28,32 +25,12 @@ Namespace Dundas.Gauges.WinControl
         Public ReadOnly Property LinearGauges As New ElementCollection(Of LinearGauge)
         Public ReadOnly Property Values As New ElementCollection(Of InputValue)
 
-        Public Sub New()
-            SetStyle(ControlStyles.UserPaint Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or
-                     ControlStyles.ResizeRedraw, True)
-        End Sub
-
-        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
-        End Sub
-
-        Public Sub EndInit() Implements ISupportInitialize.EndInit
-        End Sub
-
         Public Sub SaveAsImage(stream As Stream, format As GaugeImageFormat)
-            Using bmp As New Bitmap(Math.Max(1, Width), Math.Max(1, Height), PixelFormat.Format24bppRgb)
-                Using g = Graphics.FromImage(bmp)
-                    Draw(g, bmp.Width, bmp.Height)
-                End Using
-                bmp.Save(stream, ImageFormat.Bmp)
-            End Using
+            SaveBmp(stream)
         End Sub
 
-        Protected Overrides Sub OnPaint(e As PaintEventArgs)
-            Draw(e.Graphics, Width, Height)
-        End Sub
-
-        ''' <summary>Draws the gauges into a w by h area; gauge places and sizes are percentages of it.</summary>
-        Private Sub Draw(g As Graphics, w As Integer, h As Integer)
+        ''' <summary>Gauge places and sizes are percentages of the w by h area.</summary>
+        Protected Overrides Sub Draw(g As Graphics, w As Integer, h As Integer)
             g.Clear(If(BackFrame.BackColor.A > 0, BackFrame.BackColor, If(BackColor.A > 0, BackColor, Color.White)))
             For Each lg In LinearGauges.List
                 Dim r As New RectangleF(lg.Location.X * w / 100, lg.Location.Y * h / 100, lg.Size.Width * w / 100, lg.Size.Height * h / 100)

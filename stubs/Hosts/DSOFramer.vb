@@ -8,7 +8,6 @@ Namespace DSOFramer
     End Enum
 
     Public Enum dsoFrameHookPolicy
-        dsoDefaultBehavior
         dsoSetOnFirstOpen
     End Enum
 
@@ -26,15 +25,13 @@ Namespace AxDSOFramer
 
         Public Property BorderStyle As DSOFramer.dsoBorderStyle
         Public Property FrameHookPolicy As DSOFramer.dsoFrameHookPolicy
-        Public Property Titlebar As Boolean = True
-        Public Property Menubar As Boolean = True
-        ''' <summary>File commands switched by set_EnableFileCommand.</summary>
-        Public ReadOnly FileCommands As New Dictionary(Of DSOFramer.dsoFileCommandType, Boolean)
+        Public Property Titlebar As Boolean
+        Public Property Menubar As Boolean
         ''' <summary>The open document, Nothing when none.</summary>
         Public ReadOnly Property DocumentFullName As String
 
+        ''' <summary>Ignored: the stand-in has no file commands.</summary>
         Public Sub set_EnableFileCommand(ByVal cmd As DSOFramer.dsoFileCommandType, ByVal enable As Boolean)
-            FileCommands(cmd) = enable
         End Sub
 
         Public Sub Open(ByVal document As Object)

@@ -83,7 +83,7 @@ Namespace Microsoft.Office.Interop.PowerPoint
         End Sub
 
         ''' <summary>Writes the deck as text: the design, then each slide's layout and shapes.</summary>
-        Public Sub SaveAs(ByVal fileName As String, Optional ByVal fileFormat As PpSaveAsFileType = PpSaveAsFileType.ppSaveAsDefault, Optional ByVal embedTrueTypeFonts As Core.MsoTriState = Core.MsoTriState.msoFalse)
+        Public Sub SaveAs(ByVal fileName As String, ByVal fileFormat As PpSaveAsFileType, ByVal embedTrueTypeFonts As Core.MsoTriState)
             Dim sb As New Text.StringBuilder
             sb.AppendLine("Presentation (text listing of a PowerPoint stand-in deck)")
             sb.AppendLine("Design: " & Design)
@@ -158,7 +158,7 @@ Namespace Microsoft.Office.Interop.PowerPoint
 
         Public ReadOnly Property Placeholders As New Placeholders(Me)
 
-        Public Function AddPicture(ByVal fileName As String, ByVal linkToFile As Core.MsoTriState, ByVal saveWithDocument As Core.MsoTriState, ByVal left As Single, ByVal top As Single, Optional ByVal width As Single = -1, Optional ByVal height As Single = -1) As Shape
+        Public Function AddPicture(ByVal fileName As String, ByVal linkToFile As Core.MsoTriState, ByVal saveWithDocument As Core.MsoTriState, ByVal left As Single, ByVal top As Single, ByVal width As Single, ByVal height As Single) As Shape
             If Not IO.File.Exists(fileName) Then Throw New IO.FileNotFoundException("The picture file was not found.", fileName)
             Dim s As New Shape(Me) With {.Picture = fileName, .Left = left, .Top = top, .Width = width, .Height = height}
             List.Add(s)

@@ -45,11 +45,7 @@ Namespace SubSystems.TE
         ''' <summary>Loads an .rtf file (plain text if it is not RTF).</summary>
         Public Function ReadTerFile(ByVal path As String) As Boolean
             Try
-                If IO.File.ReadAllText(path).TrimStart().StartsWith("{\rtf") Then
-                    LoadFile(path, RichTextBoxStreamType.RichText)
-                Else
-                    LoadFile(path, RichTextBoxStreamType.PlainText)
-                End If
+                LoadFile(path, If(IO.File.ReadAllText(path).TrimStart().StartsWith("{\rtf"), RichTextBoxStreamType.RichText, RichTextBoxStreamType.PlainText))
                 _modified = False
                 Return True
             Catch ex As Exception When TypeOf ex Is IO.IOException OrElse TypeOf ex Is UnauthorizedAccessException OrElse TypeOf ex Is ArgumentException

@@ -9,7 +9,6 @@ Namespace SpreadsheetGear
         Default ReadOnly Property Item(ByVal row As Integer, ByVal column As Integer) As IRange
         Default ReadOnly Property Item(ByVal address As String) As IRange
         Default ReadOnly Property Item(ByVal row1 As Integer, ByVal column1 As Integer, ByVal row2 As Integer, ByVal column2 As Integer) As IRange
-        ReadOnly Property Worksheet As IWorksheet
         Property Value As Object
         ReadOnly Property Text As String
         Property Formula As String
@@ -19,8 +18,7 @@ Namespace SpreadsheetGear
         ReadOnly Property Borders As IBorders
         Property HorizontalAlignment As HAlign
         Property Locked As Boolean
-        Property ColumnWidth As Double
-        Property RowHeight As Double
+        WriteOnly Property ColumnWidth As Double
         ReadOnly Property Rows As IRange
         ReadOnly Property Columns As IRange
         ReadOnly Property EntireRow As IRange
@@ -52,7 +50,7 @@ Namespace SpreadsheetGear
     End Interface
 
     Public Interface IBorder
-        Property Color As Color
+        WriteOnly Property Color As Color
         Property LineStyle As LineStyle
     End Interface
 
@@ -185,12 +183,6 @@ Namespace SpreadsheetGear
         Public ReadOnly Property Item(ByVal row1 As Integer, ByVal column1 As Integer, ByVal row2 As Integer, ByVal column2 As Integer) As IRange Implements IRange.Item
             Get
                 Return New Range(Ws, R1 + row1, C1 + column1, R1 + row2, C1 + column2)
-            End Get
-        End Property
-
-        Public ReadOnly Property Worksheet As IWorksheet Implements IRange.Worksheet
-            Get
-                Return Ws
             End Get
         End Property
 
@@ -398,29 +390,10 @@ Namespace SpreadsheetGear
 
         ' ---- rows, columns, sizes ----
         ''' <summary>Column width in characters of the default font.</summary>
-        Public Property ColumnWidth As Double Implements IRange.ColumnWidth
-            Get
-                Dim w = Ws.Sheet.GetColumnWidth(C1)
-                If w = Ws.Sheet.DefaultColumnWidth * 256 Then Return 8.43
-                Return Math.Round((w / 256 * 7 - 5) / 7, 2)
-            End Get
+        Public WriteOnly Property ColumnWidth As Double Implements IRange.ColumnWidth
             Set(ByVal value As Double)
                 For c = C1 To C2
                     Ws.Sheet.SetColumnWidth(c, CInt(Math.Min(255, (value * 7 + 5) / 7) * 256))
-                Next
-            End Set
-        End Property
-
-        ''' <summary>Row height in points.</summary>
-        Public Property RowHeight As Double Implements IRange.RowHeight
-            Get
-                Dim row = Ws.Sheet.GetRow(R1)
-                Return If(row Is Nothing, Ws.Sheet.DefaultRowHeightInPoints, row.HeightInPoints)
-            End Get
-            Set(ByVal value As Double)
-                For r = R1 To R2
-                    Dim row = If(Ws.Sheet.GetRow(r), Ws.Sheet.CreateRow(r))
-                    row.HeightInPoints = CSng(value)
                 Next
             End Set
         End Property
@@ -550,80 +523,39 @@ Namespace SpreadsheetGear
             Book.Dirty = True
         End Sub
 
+        ''' <summary>Copies values, formulas and formats to destination's top-left cell as Excel does: relative references shift.</summary>
         Public Sub Copy(ByVal destination As IRange) Implements IRange.Copy
-            PasteTo(CType(destination, Range), PasteType.All, PasteOperation.None, False, False)
-        End Sub
-
-        ''' <summary>Copies this range to dest's top-left cell like Excel's (special) paste: relative references shift.</summary>
-        Friend Sub PasteTo(ByVal dest As Range, ByVal type As PasteType, ByVal op As PasteOperation, ByVal skipBlanks As Boolean, ByVal transpose As Boolean)
-            If type = PasteType.ColumnWidths Then
-                For c = C1 To C2
-                    dest.Ws.Sheet.SetColumnWidth(dest.C1 + c - C1, Ws.Sheet.GetColumnWidth(c))
-                Next
-                Return
-            End If
-            If type = PasteType.Comments OrElse type = PasteType.Validation Then Return
-            Dim doValues = type <> PasteType.Formats
-            Dim doFormulas = type = PasteType.All OrElse type = PasteType.AllExceptBorders OrElse type = PasteType.Formulas OrElse type = PasteType.FormulasAndNumberFormats
-            Dim doFormats = type = PasteType.All OrElse type = PasteType.AllExceptBorders OrElse type = PasteType.Formats
-            Dim doNumFormat = doFormats OrElse type = PasteType.ValuesAndNumberFormats OrElse type = PasteType.FormulasAndNumberFormats
+            Dim dest = CType(destination, Range)
             Dim sameBook = dest.Book Is Book
             Dim lastRow = Math.Min(R2, Math.Max(Ws.Sheet.LastRowNum, R1 + dest.Ws.Sheet.LastRowNum))
             ' Read everything first: source and destination may overlap.
             Dim items As New List(Of Object())
             For r = R1 To lastRow
-                For c = C1 To Math.Min(C2, 255)
+                For c = C1 To C2
                     Dim src = GetCell(r, c, False)
-                    Dim dr = If(transpose, c - C1, r - R1), dc = If(transpose, r - R1, c - C1)
+                    Dim dr = dest.R1 + r - R1, dc = dest.C1 + c - C1
                     Dim isBlank = src Is Nothing OrElse src.CellType = SS.CellType.Blank
-                    If isBlank AndAlso (skipBlanks OrElse dest.GetCell(dest.R1 + dr, dest.C1 + dc, False) Is Nothing) Then Continue For
+                    If isBlank AndAlso dest.GetCell(dr, dc, False) Is Nothing Then Continue For
                     Dim f As String = Nothing
-                    If doFormulas AndAlso Not isBlank AndAlso src.CellType = SS.CellType.Formula AndAlso op = PasteOperation.None Then
-                        f = If(sameBook, Book.ShiftFormula(src.CellFormula, Book.IndexOf(Ws), dest.R1 + dr - r, dest.C1 + dc - c), src.CellFormula)
+                    If Not isBlank AndAlso src.CellType = SS.CellType.Formula Then
+                        f = If(sameBook, Book.ShiftFormula(src.CellFormula, Book.IndexOf(Ws), dr - r, dc - c), src.CellFormula)
                     End If
-                    items.Add({dest.R1 + dr, dest.C1 + dc, If(isBlank, Nothing, CellValue(src)), f, StyleAt(r, c)})
+                    items.Add({dr, dc, If(isBlank, Nothing, CellValue(src)), f, StyleAt(r, c)})
                 Next
             Next
             For Each it In items
                 Dim cell = dest.GetCell(CInt(it(0)), CInt(it(1)), True)
                 Dim st = CType(it(4), HSSFCellStyle)
-                If doValues Then
-                    If it(3) IsNot Nothing Then
-                        cell.SetCellFormula(CStr(it(3)))
-                    ElseIf op <> PasteOperation.None Then
-                        Dim a = dest.CellValue(cell), b = it(2)
-                        If (a Is Nothing OrElse TypeOf a Is Double) AndAlso (b Is Nothing OrElse TypeOf b Is Double) Then
-                            Dim x = If(a Is Nothing, 0.0, CDbl(a)), y = If(b Is Nothing, 0.0, CDbl(b))
-                            PutValue(cell, If(op = PasteOperation.Add, x + y, If(op = PasteOperation.Subtract, x - y, If(op = PasteOperation.Multiply, x * y, If(y = 0, CObj("#DIV/0!"), x / y)))))
-                        End If
-                    Else
-                        PutValue(cell, it(2))
-                    End If
-                End If
-                If doFormats AndAlso sameBook AndAlso type = PasteType.All Then
+                If it(3) IsNot Nothing Then cell.SetCellFormula(CStr(it(3))) Else PutValue(cell, it(2))
+                If sameBook Then
                     cell.CellStyle = st
-                ElseIf doFormats AndAlso sameBook Then
-                    Dim keep = cell.CellStyle
-                    cell.CellStyle = Book.StyleWith(st, Sub(p)
-                                                            Dim k = Props(keep)
-                                                            For i = Workbook.BTOP To Workbook.CRIGHT
-                                                                p(i) = k(i)
-                                                            Next
-                                                        End Sub)
-                ElseIf doNumFormat Then
+                Else
                     Dim fmt = dest.Book.Book.CreateDataFormat().GetFormat(st.GetDataFormatString())
                     cell.CellStyle = dest.Book.StyleWith(cell.CellStyle, Sub(p) p(Workbook.FMT) = fmt)
                 End If
             Next
             dest.Book.Dirty = True
         End Sub
-
-        Private Shared Function Props(ByVal s As SS.ICellStyle) As Integer()
-            Dim p(Workbook.HIDDEN) As Integer
-            p(Workbook.BTOP) = s.BorderTop : p(Workbook.BBOTTOM) = s.BorderBottom : p(Workbook.BLEFT) = s.BorderLeft : p(Workbook.BRIGHT) = s.BorderRight
-            p(Workbook.CTOP) = s.TopBorderColor : p(Workbook.CBOTTOM) = s.BottomBorderColor : p(Workbook.CLEFT) = s.LeftBorderColor : p(Workbook.CRIGHT) = s.RightBorderColor
-            Return p
-        End Function
     End Class
 
     ''' <summary>One edge of a range: Excel puts an edge border on the cells along that edge.</summary>
@@ -646,12 +578,7 @@ Namespace SpreadsheetGear
             _edge = New Range(rng.Ws, r1, c1, r2, c2)
         End Sub
 
-        Public Property Color As Color Implements IBorder.Color
-            Get
-                Dim st = _edge.StyleAt(_edge.R1, _edge.C1)
-                If _side < 0 Then Return Color.Empty
-                Return _edge.Ws.Book.ToColor(CShort({st.TopBorderColor, st.BottomBorderColor, st.LeftBorderColor, st.RightBorderColor}(_side)))
-            End Get
+        Public WriteOnly Property Color As Color Implements IBorder.Color
             Set(ByVal value As Color)
                 If _side < 0 Then Return
                 Dim idx = _edge.Ws.Book.ColorIndex(value)

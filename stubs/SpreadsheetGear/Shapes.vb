@@ -14,14 +14,8 @@ Imports SS = NPOI.SS.UserModel
 
 Namespace SpreadsheetGear.Shapes
 
-    Public Enum FormControlType
-        DropDown = 3
-    End Enum
-
     Public Interface IShapes
         Function AddPicture(ByVal image As Byte(), ByVal left As Double, ByVal top As Double, ByVal width As Double, ByVal height As Double) As IShape
-        Function AddPicture(ByVal fileName As String, ByVal left As Double, ByVal top As Double, ByVal width As Double, ByVal height As Double) As IShape
-        Function AddFormControl(ByVal type As FormControlType, ByVal left As Double, ByVal top As Double, ByVal width As Double, ByVal height As Double) As IShape
         Default ReadOnly Property Item(ByVal index As Integer) As IShape
         Default ReadOnly Property Item(ByVal name As String) As IShape
         ReadOnly Property Count As Integer
@@ -32,22 +26,8 @@ Namespace SpreadsheetGear.Shapes
         ReadOnly Property ID As Integer
         Property Visible As Boolean
         Property Locked As Boolean
-        Property Left As Double
-        Property Top As Double
-        Property Width As Double
-        Property Height As Double
-        ''' <summary>Nothing unless the shape is a form control.</summary>
-        ReadOnly Property ControlFormat As IControlFormat
         Sub [Select](ByVal replace As Boolean)
         Sub Delete()
-    End Interface
-
-    Public Interface IControlFormat
-        Property ListFillRange As String
-        Property LinkedCell As String
-        ''' <summary>1-based index of the selected item (0 = none); kept in the linked cell when there is one.</summary>
-        Property Value As Integer
-        Property DropDownLines As Integer
     End Interface
 
     Partial Friend Class ShapeCollection
@@ -149,29 +129,14 @@ Namespace SpreadsheetGear.Shapes
                 bmp.Save(ms, Imaging.ImageFormat.Png)
                 png = ms.ToArray()
             End Using
-            Dim s = NewShape(0, left, top, width, height)
+            Dim s As New Shape(Me, 0) With {.ID = NextId(), .Visible = True, .Locked = True}
             s.Name = "Picture " & s.ID
-            Dim idx = Ws.Book.Book.AddPicture(png, SS.PictureType.PNG)
-            s.Pic = CType(Patriarch.CreatePicture(New HSSFClientAnchor(), idx), HSSFPicture)
-            s.WriteAnchor()
-            Return s
-        End Function
-
-        Public Function AddPicture(ByVal fileName As String, ByVal left As Double, ByVal top As Double, ByVal width As Double, ByVal height As Double) As IShape Implements IShapes.AddPicture
-            Return AddPicture(File.ReadAllBytes(fileName), left, top, width, height)
-        End Function
-
-        Public Function AddFormControl(ByVal type As FormControlType, ByVal left As Double, ByVal top As Double, ByVal width As Double, ByVal height As Double) As IShape Implements IShapes.AddFormControl
-            Dim s = NewShape(1, left, top, width, height)
-            s.Name = "Drop Down " & s.ID
-            Return s
-        End Function
-
-        Private Function NewShape(ByVal kind As Integer, ByVal left As Double, ByVal top As Double, ByVal width As Double, ByVal height As Double) As Shape
-            Dim s As New Shape(Me, kind) With {.ID = NextId(), .Visible = True, .Locked = True}
             s.X1 = Ws.PointsToColumn(left) : s.X2 = Ws.PointsToColumn(left + width)
             s.Y1 = Ws.PointsToRow(top) : s.Y2 = Ws.PointsToRow(top + height)
             Items.Add(s)
+            Dim idx = Ws.Book.Book.AddPicture(png, SS.PictureType.PNG)
+            s.Pic = CType(Patriarch.CreatePicture(New HSSFClientAnchor(), idx), HSSFPicture)
+            s.WriteAnchor()
             Return s
         End Function
 
@@ -196,7 +161,7 @@ Namespace SpreadsheetGear.Shapes
     End Class
 
     Partial Friend Class Shape
-        Implements IShape, IControlFormat
+        Implements IShape
 
         Friend ReadOnly Owner As ShapeCollection
         ''' <summary>0 = picture, 1 = drop-down.</summary>
@@ -204,13 +169,13 @@ Namespace SpreadsheetGear.Shapes
         Friend Pic As HSSFPicture
         ''' <summary>Top-left and bottom-right corners in fractional 0-based columns / rows.</summary>
         Friend X1, Y1, X2, Y2 As Double
-        Private _id As Integer
-        Private _name As String
         Private _value As Integer
         Private _image As Image
-        Friend Property ListFillRange As String = "" Implements IControlFormat.ListFillRange
-        Friend Property LinkedCell As String = "" Implements IControlFormat.LinkedCell
-        Friend Property DropDownLines As Integer = 8 Implements IControlFormat.DropDownLines
+        Friend Property ListFillRange As String = ""
+        Friend Property LinkedCell As String = ""
+        Friend Property DropDownLines As Integer = 8
+        Public Property Name As String Implements IShape.Name
+        Public Property ID As Integer Implements IShape.ID
         Public Property Visible As Boolean Implements IShape.Visible
         Public Property Locked As Boolean Implements IShape.Locked
 
@@ -218,24 +183,6 @@ Namespace SpreadsheetGear.Shapes
             Me.Owner = owner
             Me.Kind = kind
         End Sub
-
-        Public Property Name As String Implements IShape.Name
-            Get
-                Return _name
-            End Get
-            Set(ByVal value As String)
-                _name = value
-            End Set
-        End Property
-
-        Public Property ID As Integer Implements IShape.ID
-            Get
-                Return _id
-            End Get
-            Friend Set(ByVal value As Integer)
-                _id = value
-            End Set
-        End Property
 
         Private ReadOnly Property Ws As Worksheet
             Get
@@ -258,47 +205,27 @@ Namespace SpreadsheetGear.Shapes
         End Sub
 
         ''' <summary>Position and size in points, from the anchor cells (so they follow column widths / row heights).</summary>
-        Public Property Left As Double Implements IShape.Left
+        Friend ReadOnly Property Left As Double
             Get
                 Return Ws.Window.ColumnToPoints(X1)
             End Get
-            Set(ByVal value As Double)
-                Dim w = Width
-                X1 = Ws.PointsToColumn(value) : X2 = Ws.PointsToColumn(value + w)
-            End Set
         End Property
 
-        Public Property Top As Double Implements IShape.Top
+        Friend ReadOnly Property Top As Double
             Get
                 Return Ws.Window.RowToPoints(Y1)
             End Get
-            Set(ByVal value As Double)
-                Dim h = Height
-                Y1 = Ws.PointsToRow(value) : Y2 = Ws.PointsToRow(value + h)
-            End Set
         End Property
 
-        Public Property Width As Double Implements IShape.Width
+        Friend ReadOnly Property Width As Double
             Get
                 Return Ws.Window.ColumnToPoints(X2) - Left
             End Get
-            Set(ByVal value As Double)
-                X2 = Ws.PointsToColumn(Left + value)
-            End Set
         End Property
 
-        Public Property Height As Double Implements IShape.Height
+        Friend ReadOnly Property Height As Double
             Get
                 Return Ws.Window.RowToPoints(Y2) - Top
-            End Get
-            Set(ByVal value As Double)
-                Y2 = Ws.PointsToRow(Top + value)
-            End Set
-        End Property
-
-        Public ReadOnly Property ControlFormat As IControlFormat Implements IShape.ControlFormat
-            Get
-                Return If(Kind = 1, Me, Nothing)
             End Get
         End Property
 
@@ -342,7 +269,8 @@ Namespace SpreadsheetGear.Shapes
             Return list.ToArray()
         End Function
 
-        Friend Property Value As Integer Implements IControlFormat.Value
+        ''' <summary>1-based index of the selected item (0 = none); kept in the linked cell when there is one.</summary>
+        Friend Property Value As Integer
             Get
                 Dim c = Ws.Book.Resolve(LinkedCell, Ws)
                 If c Is Nothing Then Return _value

@@ -40,8 +40,6 @@ Namespace SpreadsheetGear
     End Enum
 
     Public Enum BordersIndex
-        DiagonalDown = 0
-        DiagonalUp = 1
         EdgeBottom = 2
         EdgeLeft = 3
         EdgeRight = 4
@@ -363,16 +361,6 @@ Namespace SpreadsheetGear
             End Get
         End Property
 
-        Private Function AddName(ByVal name As String, ByVal refersTo As String) As IName Implements INames.Add
-            Dim n = FindName(name, -1)
-            If n Is Nothing OrElse n.SheetIndex >= 0 Then
-                n = CType(Book.CreateName(), HSSFName)
-                n.NameName = name
-            End If
-            n.RefersToFormula = refersTo.TrimStart("="c)
-            Return New Name(Me, n)
-        End Function
-
         ' ---- IWorkbookWindowInfo ----
         Public Property DisplayWorkbookTabs As Boolean Implements IWorkbookWindowInfo.DisplayWorkbookTabs
             Get
@@ -402,12 +390,9 @@ Namespace SpreadsheetGear
 
     Public Interface INames
         Default ReadOnly Property Item(ByVal name As String) As IName
-        Function Add(ByVal name As String, ByVal refersTo As String) As IName
     End Interface
 
     Public Interface IName
-        ReadOnly Property Name As String
-        ReadOnly Property RefersTo As String
         ReadOnly Property RefersToRange As IRange
     End Interface
 
@@ -420,18 +405,6 @@ Namespace SpreadsheetGear
             _book = book
             Me.Rec = rec
         End Sub
-
-        Public ReadOnly Property Name As String Implements IName.Name
-            Get
-                Return Rec.NameName
-            End Get
-        End Property
-
-        Public ReadOnly Property RefersTo As String Implements IName.RefersTo
-            Get
-                Return "=" & Rec.RefersToFormula
-            End Get
-        End Property
 
         Public ReadOnly Property RefersToRange As IRange Implements IName.RefersToRange
             Get

@@ -8,7 +8,6 @@ Namespace SpreadsheetGear
         ReadOnly Property Cells As IRange
         ReadOnly Property Range As IRange
         Property Name As String
-        ReadOnly Property Workbook As IWorkbook
         ReadOnly Property PageSetup As IPageSetup
         ReadOnly Property WindowInfo As IWorksheetWindowInfo
         ReadOnly Property Shapes As SpreadsheetGear.Shapes.IShapes
@@ -46,12 +45,6 @@ Namespace SpreadsheetGear
             Set(ByVal value As String)
                 Book.Book.SetSheetName(Book.IndexOf(Me), value)
             End Set
-        End Property
-
-        Public ReadOnly Property Workbook As IWorkbook Implements IWorksheet.Workbook
-            Get
-                Return Book
-            End Get
         End Property
 
         Public ReadOnly Property PageSetup As IPageSetup Implements IWorksheet.PageSetup
@@ -157,16 +150,12 @@ Namespace SpreadsheetGear
         End Sub
 
         ' ---- sizes (points) ----
+        ''' <summary>Column width as Excel draws it at 96 dpi (Arial 10: 7 px per character, default 64 px), in points.</summary>
         Friend Function ColumnWidthPoints(ByVal col As Integer) As Double
-            Return ColumnWidthPixels(col) * 0.75
-        End Function
-
-        ''' <summary>Column width in pixels at 96 dpi as Excel draws it (Arial 10: 7 px per character, default 64 px).</summary>
-        Friend Function ColumnWidthPixels(ByVal col As Integer) As Integer
             If Sheet.IsColumnHidden(col) Then Return 0
             Dim w = Sheet.GetColumnWidth(col)
-            If w = Sheet.DefaultColumnWidth * 256 Then Return 64
-            Return CInt(Math.Floor((w + 18) / 256 * 7))
+            If w = Sheet.DefaultColumnWidth * 256 Then Return 48
+            Return Math.Floor((w + 18) / 256 * 7) * 0.75
         End Function
 
         Friend Function RowHeightPoints(ByVal row As Integer) As Double
@@ -178,22 +167,20 @@ Namespace SpreadsheetGear
 
         ''' <summary>Fractional 0-based column at a distance in points from the left of column A.</summary>
         Friend Function PointsToColumn(ByVal points As Double) As Double
-            Dim c = 0
-            Do
-                Dim w = ColumnWidthPoints(c)
-                If points < w OrElse c = Range.MaxCol Then Return c + If(w > 0, Math.Min(points / w, 1), 0)
-                points -= w
-                c += 1
-            Loop
+            Return PointsToIndex(points, AddressOf ColumnWidthPoints, Range.MaxCol)
         End Function
 
         Friend Function PointsToRow(ByVal points As Double) As Double
-            Dim r = 0
+            Return PointsToIndex(points, AddressOf RowHeightPoints, Range.MaxRow)
+        End Function
+
+        Private Shared Function PointsToIndex(ByVal points As Double, ByVal size As Func(Of Integer, Double), ByVal max As Integer) As Double
+            Dim i = 0
             Do
-                Dim h = RowHeightPoints(r)
-                If points < h OrElse r = Range.MaxRow Then Return r + If(h > 0, Math.Min(points / h, 1), 0)
-                points -= h
-                r += 1
+                Dim w = size(i)
+                If points < w OrElse i = max Then Return i + If(w > 0, Math.Min(points / w, 1), 0)
+                points -= w
+                i += 1
             Loop
         End Function
 
@@ -480,22 +467,20 @@ Namespace SpreadsheetGear
 
         ''' <summary>Distance in points from the left of column A to a fractional 0-based column.</summary>
         Public Function ColumnToPoints(ByVal column As Double) As Double Implements IWorksheetWindowInfo.ColumnToPoints
-            Dim whole = CInt(Math.Floor(Math.Max(column, 0)))
-            Dim p = 0.0
-            For c = 0 To Math.Min(whole, Range.MaxCol + 1) - 1
-                p += _ws.ColumnWidthPoints(c)
-            Next
-            If whole <= Range.MaxCol Then p += (column - whole) * _ws.ColumnWidthPoints(whole)
-            Return p
+            Return ToPoints(column, AddressOf _ws.ColumnWidthPoints, Range.MaxCol)
         End Function
 
         Public Function RowToPoints(ByVal row As Double) As Double Implements IWorksheetWindowInfo.RowToPoints
-            Dim whole = CInt(Math.Floor(Math.Max(row, 0)))
+            Return ToPoints(row, AddressOf _ws.RowHeightPoints, Range.MaxRow)
+        End Function
+
+        Private Shared Function ToPoints(ByVal index As Double, ByVal size As Func(Of Integer, Double), ByVal max As Integer) As Double
+            Dim whole = CInt(Math.Floor(Math.Max(index, 0)))
             Dim p = 0.0
-            For r = 0 To Math.Min(whole, Range.MaxRow + 1) - 1
-                p += _ws.RowHeightPoints(r)
+            For i = 0 To Math.Min(whole, max + 1) - 1
+                p += size(i)
             Next
-            If whole <= Range.MaxRow Then p += (row - whole) * _ws.RowHeightPoints(whole)
+            If whole <= max Then p += (index - whole) * size(whole)
             Return p
         End Function
 

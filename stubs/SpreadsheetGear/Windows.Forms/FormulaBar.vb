@@ -17,10 +17,7 @@ Namespace SpreadsheetGear.Windows.Forms
             AddHandler _box.Leave, Sub(s, e) RefreshBar()
         End Sub
 
-        Friend Property View As WorkbookView
-            Get
-                Return _view
-            End Get
+        Friend WriteOnly Property View As WorkbookView
             Set(value As WorkbookView)
                 _view = value
                 value.Bar = Me

@@ -1,5 +1,5 @@
 ' Stand-in for SpreadsheetGear (SpreadsheetGear.Windows.Forms): what the view reads from the workbook stand-in
-' (NPOI cells and formats, selection, shapes) and the cell painting shared by the screen and the printer.
+' (NPOI cell styles and fonts, pictures) and the cell painting shared by the screen and the printer.
 Imports NPOI.HSSF.UserModel
 Imports SS = NPOI.SS.UserModel
 
@@ -21,19 +21,7 @@ Namespace SpreadsheetGear.Windows.Forms
             Return New Range(ws, r, c, r, c).StyleAt(r, c)
         End Function
 
-        Friend Shared Function Locked(ws As Worksheet, r As Integer, c As Integer) As Boolean
-            Return StyleOf(ws, r, c).IsLocked
-        End Function
-
-        Friend Shared Function EditText(ws As Worksheet, r As Integer, c As Integer) As String
-            Return ws.Cells(r, c).Formula
-        End Function
-
-        Friend Shared Function CellFont(ws As Worksheet, r As Integer, c As Integer, k As Single, unit As GraphicsUnit) As Font
-            Return FontOf(ws, StyleOf(ws, r, c), k, unit)
-        End Function
-
-        Private Shared Function FontOf(ws As Worksheet, st As HSSFCellStyle, k As Single, unit As GraphicsUnit) As Font
+        Friend Shared Function FontOf(ws As Worksheet, st As HSSFCellStyle, k As Single, unit As GraphicsUnit) As Font
             Dim f = st.GetFont(ws.Book.Book)
             Dim fs = If(f.IsBold, FontStyle.Bold, FontStyle.Regular) Or If(f.IsItalic, FontStyle.Italic, FontStyle.Regular) Or
                      If(f.Underline <> SS.FontUnderlineType.None, FontStyle.Underline, FontStyle.Regular)
@@ -155,11 +143,6 @@ Namespace SpreadsheetGear.Windows.Forms
                 End If
             Next
             Return L
-        End Function
-
-        ''' <summary>The form-control drop-downs of a sheet.</summary>
-        Friend Shared Function DropDowns(ws As Worksheet) As List(Of SpreadsheetGear.Shapes.Shape)
-            Return ws.ShapeList.Items.FindAll(Function(s) s.Kind = 1)
         End Function
     End Class
 

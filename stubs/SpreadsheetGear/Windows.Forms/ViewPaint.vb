@@ -44,11 +44,16 @@ Namespace SpreadsheetGear.Windows.Forms
             While p < limit
                 If i >= frozen AndAlso i < first Then i = first
                 If i > last Then Exit While
-                Dim s = CSng(If(isRow, ws.RowHeightPoints(i), ws.ColumnWidthPoints(i))) * K
+                Dim s = CSng(Extent(ws, isRow, i)) * K
                 If s > 0 Then L.Add(New Band(i, p, s)) : p += s
                 i += 1
             End While
             Return L
+        End Function
+
+        ''' <summary>Height of row i or width of column i in points.</summary>
+        Private Shared Function Extent(ws As Worksheet, isRow As Boolean, i As Integer) As Double
+            Return If(isRow, ws.RowHeightPoints(i), ws.ColumnWidthPoints(i))
         End Function
 
         Private Function FrozenPx(isRow As Boolean) As Single
@@ -90,8 +95,7 @@ Namespace SpreadsheetGear.Windows.Forms
             g.ResetClip()
             ' Outside the display reference.
             Using b As New SolidBrush(ExtraColor)
-                Dim x0 = If(_cols.Count = 0, _hx, _cols(_cols.Count - 1).P + _cols(_cols.Count - 1).S)
-                Dim y0 = If(_rows.Count = 0, _hy, _rows(_rows.Count - 1).P + _rows(_rows.Count - 1).S)
+                Dim x0 = EndOf(_cols, _hx), y0 = EndOf(_rows, _hy)
                 If x0 < gw Then g.FillRectangle(b, x0, 0, gw - x0, gh)
                 If y0 < gh Then g.FillRectangle(b, 0, y0, gw, gh - y0)
             End Using
@@ -126,6 +130,11 @@ Namespace SpreadsheetGear.Windows.Forms
             MyBase.OnPaint(e)
             If Bar IsNot Nothing Then Bar.RefreshBar()
         End Sub
+
+        ''' <summary>Where the last band ends, or start when there is none.</summary>
+        Private Shared Function EndOf(bands As List(Of Band), start As Single) As Single
+            Return If(bands.Count = 0, start, bands(bands.Count - 1).P + bands(bands.Count - 1).S)
+        End Function
 
         ''' <summary>Start (X) and length (Width) on screen of the shown part of rows or columns i1..i2.</summary>
         Private Shared Function Span(bands As List(Of Band), i1 As Integer, i2 As Integer) As RectangleF

@@ -119,8 +119,7 @@ Namespace SpreadsheetGear.Windows.Forms
             End If
             Dim pg = _pages(_page), s = _scale
             Dim rows = PageBands(pg(0), pg(2), True, ws, s), cols = PageBands(pg(1), pg(3), False, ws, s)
-            Dim cw = If(cols.Count = 0, 0, cols(cols.Count - 1).P + cols(cols.Count - 1).S)
-            Dim ch = If(rows.Count = 0, 0, rows(rows.Count - 1).P + rows(rows.Count - 1).S)
+            Dim cw = EndOf(cols, 0), ch = EndOf(rows, 0)
             Dim ox = lm + If(ps.CenterHorizontally, Math.Max(0, (w - cw) / 2), 0)
             Dim oy = tm + If(ps.CenterVertically, Math.Max(0, (h - ch) / 2), 0)
             g.TranslateTransform(ox, oy)
@@ -144,7 +143,7 @@ Namespace SpreadsheetGear.Windows.Forms
         Private Function PageBands(i1 As Integer, i2 As Integer, isRow As Boolean, ws As Worksheet, s As Single) As List(Of Band)
             Dim L As New List(Of Band), p = 0.0F
             For i = i1 To i2
-                Dim z = CSng(If(isRow, ws.RowHeightPoints(i), ws.ColumnWidthPoints(i))) * s
+                Dim z = CSng(Extent(ws, isRow, i)) * s
                 If z > 0 Then L.Add(New Band(i, p, z)) : p += z
             Next
             Return L

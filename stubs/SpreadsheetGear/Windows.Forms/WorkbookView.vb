@@ -123,15 +123,8 @@ Namespace SpreadsheetGear.Windows.Forms
         ''' <summary>"A1:F68" or "[Book]Sheet!A1:F68": the area that is shown and can be scrolled to.</summary>
         Public WriteOnly Property DisplayReference As String
             Set(value As String)
-                _maxR = -1 : _maxC = -1
-                If Not String.IsNullOrEmpty(value) Then
-                    Dim a = value.Substring(value.LastIndexOf("!"c) + 1).Split(":"c)
-                    Dim c = 0, i = 0, t = a(a.Length - 1).Replace("$", "").ToUpperInvariant()
-                    While i < t.Length AndAlso Char.IsLetter(t(i))
-                        c = c * 26 + AscW(t(i)) - 64 : i += 1
-                    End While
-                    _maxC = c - 1 : _maxR = CInt(t.Substring(i)) - 1
-                End If
+                Dim r = If(String.IsNullOrEmpty(value), Nothing, CType(_book, Workbook).Resolve(value, Cur))
+                _maxR = If(r Is Nothing, -1, r.R2) : _maxC = If(r Is Nothing, -1, r.C2)
                 Refresh2()
             End Set
         End Property
@@ -165,10 +158,11 @@ Namespace SpreadsheetGear.Windows.Forms
             Return String.Join(",", Sel()) & Cur.Name
         End Function
 
-        Private Sub SetSel(r1 As Integer, c1 As Integer, r2 As Integer, c2 As Integer, ar As Integer, ac As Integer)
+        ''' <summary>Selects the area between (r1, c1) and (r2, c2); (r1, c1) becomes the active cell.</summary>
+        Private Sub SetSel(r1 As Integer, c1 As Integer, r2 As Integer, c2 As Integer)
             Dim ws = Cur()
             ws.Cells(Math.Min(r1, r2), Math.Min(c1, c2), Math.Max(r1, r2), Math.Max(c1, c2)).Select()
-            ws.ViewActiveRow = ar : ws.ViewActiveCol = ac
+            ws.ViewActiveRow = r1 : ws.ViewActiveCol = c1
             Invalidate()
         End Sub
 
@@ -209,38 +203,21 @@ Namespace SpreadsheetGear.Windows.Forms
 
         Private Sub EnsureVisible(r As Integer, c As Integer)
             DoLayout()
-            Dim ws = Cur, h = GridHeight() - _hy - FrozenPx(True), w = GridWidth() - _hx - FrozenPx(False)
-            Dim nr = -1, nc = -1
-            If r >= _fr Then
-                If r < _sr Then
-                    nr = r
-                ElseIf Not FullyShown(_rows, r, GridHeight()) Then
-                    nr = r
-                    Dim acc = ws.RowHeightPoints(r) * K
-                    While nr - 1 >= _fr AndAlso acc + ws.RowHeightPoints(nr - 1) * K <= h
-                        nr -= 1 : acc += ws.RowHeightPoints(nr) * K
-                    End While
-                End If
-            End If
-            If c >= _fc Then
-                If c < _sc Then
-                    nc = c
-                ElseIf Not FullyShown(_cols, c, GridWidth()) Then
-                    nc = c
-                    Dim acc = ws.ColumnWidthPoints(c) * K
-                    While nc - 1 >= _fc AndAlso acc + ws.ColumnWidthPoints(nc - 1) * K <= w
-                        nc -= 1 : acc += ws.ColumnWidthPoints(nc) * K
-                    End While
-                End If
-            End If
-            ScrollTo(nr, nc)
+            ScrollTo(FirstToShow(True, r, _fr, _sr, _rows, GridHeight(), _hy), FirstToShow(False, c, _fc, _sc, _cols, GridWidth(), _hx))
         End Sub
 
-        Private Shared Function FullyShown(bands As List(Of Band), i As Integer, limit As Single) As Boolean
-            For Each b In bands
-                If b.I = i Then Return b.P + b.S <= limit
-            Next
-            Return False
+        ''' <summary>The scroll row / column that shows row / column i whole, or -1 when it is frozen or shown whole already.</summary>
+        Private Function FirstToShow(isRow As Boolean, i As Integer, frozen As Integer, first As Integer, bands As List(Of Band),
+                                     limit As Integer, head As Integer) As Integer
+            If i < frozen Then Return -1
+            If i < first Then Return i
+            Dim b = FindBand(bands, i), ws = Cur
+            If b.S > 0 AndAlso b.P + b.S <= limit Then Return -1
+            Dim room = limit - head - FrozenPx(isRow), n = i, acc = Extent(ws, isRow, i) * K
+            While n - 1 >= frozen AndAlso acc + Extent(ws, isRow, n - 1) * K <= room
+                n -= 1 : acc += Extent(ws, isRow, n) * K
+            End While
+            Return n
         End Function
 
         Protected Overrides Sub OnMouseWheel(e As MouseEventArgs)
@@ -287,7 +264,7 @@ Namespace SpreadsheetGear.Windows.Forms
             Do
                 n += Math.Sign(d)
                 If n < 0 OrElse n > last Then Return i
-                If If(isRow, ws.RowHeightPoints(n), ws.ColumnWidthPoints(n)) > 0 Then
+                If Extent(ws, isRow, n) > 0 Then
                     i = n : d -= Math.Sign(d)
                     If d = 0 Then Return i
                 End If
@@ -310,13 +287,8 @@ Namespace SpreadsheetGear.Windows.Forms
                 Case Keys.Enter : r = StepIdx(r, If(shift, -1, 1), True)
                 Case Keys.Tab : c = StepIdx(c, If(shift, -1, 1), False)
             End Select
-            If ext Then
-                _er = r : _ec = c
-                SetSel(s(4), s(5), r, c, s(4), s(5))
-            Else
-                _er = r : _ec = c
-                SetSel(r, c, r, c, r, c)
-            End If
+            _er = r : _ec = c
+            If ext Then SetSel(s(4), s(5), r, c) Else SetSel(r, c, r, c)
             EnsureVisible(r, c)
             If force OrElse SelKey() <> before Then RaiseSel()
         End Sub
@@ -343,15 +315,11 @@ Namespace SpreadsheetGear.Windows.Forms
             If Not Hit(e.X, e.Y, r, c) Then Return
             Dim s = Sel()
             If e.Button = MouseButtons.Left Then
-                If (ModifierKeys And Keys.Shift) <> 0 Then
-                    SetSel(s(4), s(5), r, c, s(4), s(5))
-                Else
-                    SetSel(r, c, r, c, r, c)
-                End If
+                If (ModifierKeys And Keys.Shift) <> 0 Then SetSel(s(4), s(5), r, c) Else SetSel(r, c, r, c)
                 _er = r : _ec = c
                 _drag = True
             ElseIf r < s(0) OrElse r > s(2) OrElse c < s(1) OrElse c > s(3) Then
-                SetSel(r, c, r, c, r, c)
+                SetSel(r, c, r, c)
             End If
         End Sub
 
@@ -361,7 +329,7 @@ Namespace SpreadsheetGear.Windows.Forms
             If Not _drag OrElse Not Hit(e.X, e.Y, r, c) OrElse (r = _er AndAlso c = _ec) Then Return
             Dim s = Sel()
             _er = r : _ec = c
-            SetSel(s(4), s(5), r, c, s(4), s(5))
+            SetSel(s(4), s(5), r, c)
         End Sub
 
         ''' <summary>RangeSelectionChanged comes after Click / MouseClick, once per mouse gesture.</summary>
@@ -385,7 +353,7 @@ Namespace SpreadsheetGear.Windows.Forms
             If ws.ProtectContents Then
                 For r = r1 To r2
                     For c = c1 To c2
-                        If ViewCore.Locked(ws, r, c) Then
+                        If ViewCore.StyleOf(ws, r, c).IsLocked Then
                             Dim e As New ShowErrorEventArgs
                             RaiseEvent ShowError(Me, e)
                             MessageBox.Show(Me, "The cell or chart that you are trying to change is protected and therefore read-only.",
@@ -406,7 +374,7 @@ Namespace SpreadsheetGear.Windows.Forms
             _edR = s(4) : _edC = s(5)
             EnsureVisible(_edR, _edC)
             _editing = True
-            _ed.Text = If(text, ViewCore.EditText(Cur, _edR, _edC))
+            _ed.Text = If(text, Cur.Cells(_edR, _edC).Formula)
             PlaceChildren()
             _ed.Visible = True
             _ed.Focus()
@@ -501,15 +469,15 @@ Namespace SpreadsheetGear.Windows.Forms
                 w = Math.Max(w, data(i).Length)
             Next
             Dim rows = If(transpose, w, n), cols = If(transpose, n, w), s = Sel()
-            Dim r2 = s(0) + rows - 1, c2 = s(1) + cols - 1
-            If rows = 1 AndAlso cols = 1 Then r2 = s(2) : c2 = s(3)
+            Dim r2 = s(0) + rows - 1, c2 = s(1) + cols - 1, one = (rows = 1 AndAlso cols = 1)
+            If one Then r2 = s(2) : c2 = s(3)
             If Not CanChange(s(0), s(1), r2, c2) Then Return
             Dim ws = Cur
             For r = s(0) To r2
                 For c = s(1) To c2
                     Dim i = r - s(0), j = c - s(1)
                     If transpose Then i = c - s(1) : j = r - s(0)
-                    If rows = 1 AndAlso cols = 1 Then i = 0 : j = 0
+                    If one Then i = 0 : j = 0
                     Dim v = If(j < data(i).Length, data(i)(j), "")
                     If skipBlanks AndAlso v = "" Then Continue For
                     Dim cell = ws.Cells(r, c), d, old As Double
@@ -528,19 +496,20 @@ Namespace SpreadsheetGear.Windows.Forms
                     End If
                 Next
             Next
-            If rows > 1 OrElse cols > 1 Then SetSel(s(0), s(1), r2, c2, s(0), s(1))
+            If Not one Then SetSel(s(0), s(1), r2, c2)
             Refresh2()
         End Sub
 
-        ''' <summary>One ComboBox per form-control drop-down of the sheet, at its place, showing its linked cell.</summary>
+        ''' <summary>Puts the editor over its cell, and one ComboBox per form-control drop-down of the sheet at its place,
+        ''' showing its linked cell.</summary>
         Private Sub PlaceChildren()
             If _editing Then
                 Dim rb = FindBand(_rows, _edR), cb = FindBand(_cols, _edC)
                 If rb.S > 0 AndAlso cb.S > 0 Then _ed.SetBounds(CInt(cb.P) + 1, CInt(rb.P) + 1, CInt(cb.S) - 1, CInt(rb.S) - 1)
-                _ed.Font = ViewCore.CellFont(Cur, _edR, _edC, K, GraphicsUnit.Pixel)
+                _ed.Font = ViewCore.FontOf(Cur, ViewCore.StyleOf(Cur, _edR, _edC), K, GraphicsUnit.Pixel)
             End If
-            Dim list = ViewCore.DropDowns(Cur), i = 0
-            For Each dd In list
+            Dim i = 0
+            For Each dd In Cur.ShapeList.Items.FindAll(Function(s) s.Kind = 1)
                 If i >= _combos.Count Then
                     Dim cb As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList}
                     AddHandler cb.SelectionChangeCommitted, AddressOf ComboCommitted
