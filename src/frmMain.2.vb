@@ -83,6 +83,9 @@ Partial Public Class frmMain
         WorkbookView1.ContextMenuStrip = Nothing
         WorkbookView2.ContextMenuStrip = Nothing
 
+        ' The top panel holds the menu and both toolbars; its minimum height keeps the third row shown.
+        ToolStripContainer1.TopToolStripPanel.MinimumSize = New Size(0, ToolStrip1.Bottom)
+
         SplitContainer1.Panel2Collapsed = True
         SplitContainer1.Panel2.BackColor = System.Drawing.Color.Gray
         ToolStripSeparator9.Visible = False

@@ -118,7 +118,7 @@ Partial Public Class frmMain
                         ' PasteType, Operation, SkipBlankCells and TransposeCells are used as they
                         ' stand once the dialog closes with OK.
                         WorkbookView1.PasteSpecial(PasteType, Operation, SkipBlankCells, TransposeCells)
-                        RangeSelectionChanged(True)
+                        RangeSelectionChanged()
                     End If
                 End If
             End If

@@ -48,6 +48,7 @@ Partial Class frmVideo
         Me.MinimizeBox = False
         Me.Name = "frmVideo"
         Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Text = "frmVideo"
         CType(Me.AxWindowsMediaPlayer1, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)

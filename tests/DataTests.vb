@@ -213,6 +213,7 @@ Public Class DataTests
     Public Sub PasteSpecialAddsTheCopiedValue()
         Dim main As frmMain = OpenNewScorecard()
         Dim v = main.WorkbookView1
+        NameKpis(main, "Sales")
         TypeAt(v, 3, 1, "100")
         TypeAt(v, 3, 2, "5")
         MoveTo(v, 3, 2)
@@ -225,6 +226,10 @@ Public Class DataTests
                       End Sub)
         main.PasteSpecialToolStripMenuItem.PerformClick()
         Assert.Equal(105.0, Sheet(main, "ScorecardCurrent").Cells(3, 1).Value)
+        Assert.Equal(105.0, Sheet(main, "HistoricalData").Cells(ActualRow(main), 5).Value)
+        Pick(v, "MonthCombo", OtherMonth())
+        Pick(v, "MonthCombo", Now.Month - 1)
+        Assert.Equal("105", Sheet(main, "ScorecardCurrent").Cells(3, 1).Text)
         Assert.Empty(Messages)
     End Sub
 
@@ -244,23 +249,27 @@ Public Class DataTests
         Assert.Empty(Messages)
     End Sub
 
-    <Fact>
-    Public Sub PrintPreviewShowsThePage()
-        Dim main As frmMain = OpenNewScorecard()
+    ''' <summary>The first page File > Print Preview shows.</summary>
+    Private Function PreviewPage(ByVal main As frmMain) As Drawing.Bitmap
         Dim page As Drawing.Bitmap = Nothing
-        Steps.Enqueue(Sub(f)
-                          page = New Drawing.Bitmap(Find(Of PictureBox)(f).First().Image)
-                          f.Close()
-                      End Sub)
-        main.PrintPreviewToolStripMenuItem.PerformClick()
+        UseDialog(Of Form)(main.PrintPreviewToolStripMenuItem, Sub(f) page = New Drawing.Bitmap(Find(Of PictureBox)(f).First().Image))
         Assert.NotNull(page)
-        Dim inked = 0
-        For x = 0 To page.Width - 1 Step 4
-            For y = 0 To page.Height - 1 Step 4
-                If page.GetPixel(x, y).R < 128 Then inked += 1
+        Return page
+    End Function
+
+    <Fact>
+    Public Sub PrintPreviewShowsTheCellsText()
+        Dim main As frmMain = OpenNewScorecard()
+        Dim before = PreviewPage(main)
+        TypeAt(main.WorkbookView1, 3, 4, "Shipped late in the month")
+        Dim after = PreviewPage(main)
+        Dim changed = 0
+        For x = 0 To after.Width - 1
+            For y = 0 To after.Height - 1
+                If after.GetPixel(x, y) <> before.GetPixel(x, y) Then changed += 1
             Next
         Next
-        Assert.True(inked > 20)
+        Assert.True(changed > 50, changed & " pixels changed")
         Assert.Empty(Messages)
     End Sub
 

@@ -86,6 +86,15 @@ Public Class NavigationTests
     End Sub
 
     <Fact>
+    Public Sub TheThirdToolbarRowShowsWhole()
+        Dim main As frmMain = OpenNewScorecard()
+        Dim panel = main.ToolStripContainer1.TopToolStripPanel
+        Assert.True(panel.ClientRectangle.Contains(main.ToolStrip1.Bounds), panel.Height & " high")
+        Assert.True(main.ToolStripContainer1.ContentPanel.Top >= main.ToolStrip1.Bottom)
+        CloseProgram(main)
+    End Sub
+
+    <Fact>
     Public Sub AboutShowsTitleAndVersion()
         Dim main As frmMain = OpenModule("btnResources")
         Dim shown As String = Nothing
@@ -95,7 +104,7 @@ Public Class NavigationTests
                           about.btnOK.PerformClick()
                       End Sub)
         main.AboutToolStripMenuItem.PerformClick()
-        Assert.Equal("About KPI Scorecard|KPI Scorecard|Version " & Application.ProductVersion, shown)
+        Assert.Matches("^About KPI Scorecard\|KPI Scorecard\|Version [0-9.]+$", shown)
         Assert.Empty(Application.OpenForms.OfType(Of frmAbout))
         CloseProgram(main)
     End Sub

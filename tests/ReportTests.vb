@@ -103,6 +103,18 @@ Public Class ReportTests
     End Sub
 
     <Fact>
+    Public Sub VarianceShowsAsAPercentAndTheColumnNumberDoesNotShow()
+        Dim main As frmMain = Hand.OpenFilledScorecard()
+        main.ReportToolStripButton.PerformClick()
+        main.GenReportButton.PerformClick()
+        Dim sheet As SpreadsheetGear.IWorksheet = main.WorkbookView2.ActiveWorksheet
+        Assert.Equal("67%", sheet.Cells("C7").Text)
+        Assert.Equal(Color.White.ToArgb(), sheet.Cells("A2").Font.Color.ToArgb())
+        Assert.Empty(Messages)
+        CloseProgram(main)
+    End Sub
+
+    <Fact>
     Public Sub ReportChoicesFollowTheTickRulesAndPeriodClamps()
         Dim main As frmMain = Hand.OpenFilledScorecard()
         main.ReportToolStripButton.PerformClick()

@@ -142,10 +142,12 @@ Public Class ResourceTests
     End Sub
 
     <Fact>
-    Public Sub HelpVideoOpensTheLessonWindow()
+    Public Sub HelpVideoOpensTheLessonWindowAtTheBottomRight()
         main.OverviewToolStripMenuItem.PerformClick()
         Dim video = Application.OpenForms.OfType(Of frmVideo).Single()
         Assert.EndsWith("datmodule_help.wmv", video.AxWindowsMediaPlayer1.URL)
+        Dim area = Screen.PrimaryScreen.WorkingArea
+        Assert.Equal(New Point(area.Width - video.Width, area.Height - video.Height), video.Location)
         main.ResourcesToolStripMenuItem.PerformClick()
         Assert.True(video.IsDisposed)
         Assert.Empty(Messages)

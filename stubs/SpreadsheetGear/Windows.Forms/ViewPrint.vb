@@ -103,7 +103,10 @@ Namespace SpreadsheetGear.Windows.Forms
 
         Private Sub PrintPage(sender As Object, e As PrintPageEventArgs)
             Dim ws = Cur, ps = ws.PageSetup, g = e.Graphics
-            g.PageUnit = GraphicsUnit.Point
+            ' Drawn in points through a scale, with fonts in world units: libgdiplus lays out text in
+            ' Point page units with pixel line heights, which pushes bottom-aligned text out of its row.
+            g.PageUnit = GraphicsUnit.Pixel
+            g.ScaleTransform(g.DpiX / 72, g.DpiY / 72)
             Dim pw = e.PageBounds.Width * 0.72F, ph = e.PageBounds.Height * 0.72F
             Dim lm = CSng(ps.LeftMargin), tm = CSng(ps.TopMargin)
             Dim w = pw - lm - CSng(ps.RightMargin), h = ph - tm - CSng(ps.BottomMargin)
@@ -123,15 +126,15 @@ Namespace SpreadsheetGear.Windows.Forms
             Dim ox = lm + If(ps.CenterHorizontally, Math.Max(0, (w - cw) / 2), 0)
             Dim oy = tm + If(ps.CenterVertically, Math.Max(0, (h - ch) / 2), 0)
             g.TranslateTransform(ox, oy)
-            ViewCore.DrawCells(g, ws, rows, cols, s, GraphicsUnit.Point, ps.PrintGridlines, ps.BlackAndWhite)
+            ViewCore.DrawCells(g, ws, rows, cols, s, GraphicsUnit.Pixel, ps.PrintGridlines, ps.BlackAndWhite)
             g.SetClip(New RectangleF(0, 0, cw, ch))
             Dim x0 = ws.WindowInfo.ColumnToPoints(pg(1)), y0 = ws.WindowInfo.RowToPoints(pg(0))
             For Each p In ViewCore.Pictures(ws)
                 g.DrawImage(p.Key, CSng(p.Value.X - x0) * s, CSng(p.Value.Y - y0) * s, p.Value.Width * s, p.Value.Height * s)
             Next
             g.ResetClip()
-            g.ResetTransform()
-            Using f As New Font("Arial", 10, FontStyle.Regular, GraphicsUnit.Point), sf As New StringFormat With {.Alignment = StringAlignment.Center}
+            g.TranslateTransform(-ox, -oy)
+            Using f As New Font("Arial", 10, FontStyle.Regular, GraphicsUnit.Pixel), sf As New StringFormat With {.Alignment = StringAlignment.Center}
                 g.DrawString(HeaderText(ps.CenterHeader, ws), f, Brushes.Black, pw / 2, CSng(ps.HeaderMargin), sf)
                 g.DrawString(HeaderText(ps.CenterFooter, ws), f, Brushes.Black, pw / 2, ph - CSng(ps.FooterMargin) - f.GetHeight(g), sf)
             End Using
