@@ -50,9 +50,7 @@ Public Module Program
     ''' offers New, which is answered with a new scorecard at scorecardPath (unless Nothing).
     ''' </summary>
     Public Function OpenModule(ByVal button As String, Optional ByVal scorecardPath As String = Nothing) As frmMain
-        For Each leftOver As frmMain In Application.OpenForms.OfType(Of frmMain)().ToArray()
-            CloseProgram(leftOver)
-        Next
+        CloseLeftovers()
         Dialogs.Reset()
         Assert.True(ReadSettingsAsMain())
         Piracy = New PiracyDotNET.Piracy
@@ -83,6 +81,13 @@ Public Module Program
         GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
     End Sub
 
+    ''' <summary>Closes the main windows a test left open.</summary>
+    Public Sub CloseLeftovers()
+        For Each leftOver As frmMain In Application.OpenForms.OfType(Of frmMain)().ToArray()
+            CloseProgram(leftOver)
+        Next
+    End Sub
+
     ''' <summary>Closes the main window without saving, as a user answering No.</summary>
     Public Sub CloseProgram(ByVal main As frmMain)
         IsScoreCardModified = False
@@ -90,3 +95,16 @@ Public Module Program
         Pump(200)
     End Sub
 End Module
+
+''' <summary>
+''' Tests that open the program's windows: what a test leaves open is closed after it, so that no
+''' window is left to Mono's finalizers when the test domain unloads (a ToolStrip's combo boxes then
+''' lay out with fonts already freed, and the run fails).
+''' </summary>
+Public MustInherit Class WindowTests
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        CloseLeftovers()
+    End Sub
+End Class

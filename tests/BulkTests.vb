@@ -1,6 +1,7 @@
 Imports Dundas.Charting.WinControl
 
 Public Class BulkTests
+    Inherits WindowTests
 
     ''' <summary>Issue 7: the data view's charts and gauge carry the scorecard's values, and follow an entry.</summary>
     <Fact>

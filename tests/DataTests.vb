@@ -114,6 +114,7 @@ Public Module UserInput
 End Module
 
 Public Class DataTests
+    Inherits WindowTests
 
     <Fact>
     Public Sub ActualTypedOrDeletedGoesToHistory()

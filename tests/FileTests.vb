@@ -1,6 +1,7 @@
 Imports System.Reflection
 
 Public Class FileTests
+    Inherits WindowTests
 
     ''' <summary>A path for a new scorecard of that name, with no backups left from earlier runs.</summary>
     Private Shared Function Fresh(ByVal name As String) As String

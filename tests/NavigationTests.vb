@@ -1,4 +1,5 @@
 Public Class NavigationTests
+    Inherits WindowTests
 
     <Fact>
     Public Sub ScorecardChoiceOffersNewAndLoadsIt()

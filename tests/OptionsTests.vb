@@ -1,4 +1,5 @@
 Public Class OptionsTests
+    Inherits WindowTests
 
     Private Shared Function Cell(ByVal main As frmMain, ByVal sheet As String, ByVal address As String) As Object
         Return main.WorkbookView1.ActiveWorkbook.Worksheets(sheet).Cells(address).Value

@@ -55,6 +55,7 @@ Friend NotInheritable Class Hand
 End Class
 
 Public Class ReportTests
+    Inherits WindowTests
 
     Private Shared Function Picture(ByVal k As Integer) As String
         Return Path.Combine(StartupPath, "TempPictures", "KPI_" & k & ".bmp")

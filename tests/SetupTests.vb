@@ -1,4 +1,5 @@
 Public Class SetupTests
+    Inherits WindowTests
 
     <Fact>
     Public Sub NewScorecardOpensThisMonthWithChartsAndEveryView()

@@ -1,6 +1,7 @@
 Imports System.Globalization
 
 Public Class WizardTests
+    Inherits WindowTests
 
     ''' <summary>File > Export Data: every KPI (Select All), periods first..last, the chosen rows, saved to xls.</summary>
     Private Shared Sub Export(ByVal main As frmMain, ByVal first As Integer, ByVal last As Integer, ByVal xls As String)
