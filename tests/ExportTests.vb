@@ -5,13 +5,9 @@ Imports SpreadsheetGear
 
 ''' <summary>On a new scorecard: Edit and Tools commands, Help, and the report's exports.</summary>
 Public Class ExportTests
-    Implements IDisposable
+    Inherits WindowTests
 
     Private ReadOnly main As frmMain = OpenNewScorecard()
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        CloseProgram(main)
-    End Sub
 
     ''' <summary>Pastes text from another program into a cell of the shown sheet.</summary>
     Private Sub PasteInto(ByVal cell As String, ByVal text As String)
