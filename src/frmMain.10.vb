@@ -405,6 +405,9 @@ Partial Public Class frmMain
             If GraphsComboBox.SelectedIndex = 0 Then
                 ' Graph option 0 adds charts for the report just written.
                 GenReportCharts()
+            Else
+                ' Without charts the print area ends with the last block, the row above rowpos.
+                EndRowOfReport = rowpos - 1
             End If
 
             ReportGroupBox.Enabled = True

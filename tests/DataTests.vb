@@ -107,6 +107,25 @@ Public Module UserInput
         Return main.WorkbookView1.ActiveWorkbook.Worksheets(name)
     End Function
 
+    ''' <summary>The first page File > Print Preview shows.</summary>
+    Public Function PreviewPage(ByVal main As frmMain) As Drawing.Bitmap
+        Dim page As Drawing.Bitmap = Nothing
+        UseDialog(Of Form)(main.PrintPreviewToolStripMenuItem, Sub(f) page = New Drawing.Bitmap(Find(Of PictureBox)(f).First().Image))
+        Assert.NotNull(page)
+        Return page
+    End Function
+
+    ''' <summary>How many pixels differ between two pages.</summary>
+    Public Function Changed(ByVal before As Drawing.Bitmap, ByVal after As Drawing.Bitmap) As Integer
+        Dim count = 0
+        For x = 0 To after.Width - 1
+            For y = 0 To after.Height - 1
+                If after.GetPixel(x, y) <> before.GetPixel(x, y) Then count += 1
+            Next
+        Next
+        Return count
+    End Function
+
     ''' <summary>0-based HistoricalData row of the shown month's actual (its target is the next row).</summary>
     Public Function ActualRow(ByVal main As frmMain) As Integer
         Return CInt(Sheet(main, "HistoricalData").Cells(3, 4).Value) - 1
@@ -250,27 +269,17 @@ Public Class DataTests
         Assert.Empty(Messages)
     End Sub
 
-    ''' <summary>The first page File > Print Preview shows.</summary>
-    Private Function PreviewPage(ByVal main As frmMain) As Drawing.Bitmap
-        Dim page As Drawing.Bitmap = Nothing
-        UseDialog(Of Form)(main.PrintPreviewToolStripMenuItem, Sub(f) page = New Drawing.Bitmap(Find(Of PictureBox)(f).First().Image))
-        Assert.NotNull(page)
-        Return page
-    End Function
-
+    ''' <summary>Issue 19: the page holds the scorecard, A1:F68, and none of the helper columns.</summary>
     <Fact>
-    Public Sub PrintPreviewShowsTheCellsText()
+    Public Sub PrintPreviewShowsTheScorecardsCellsOnly()
         Dim main As frmMain = OpenNewScorecard()
         Dim before = PreviewPage(main)
         TypeAt(main.WorkbookView1, 3, 4, "Shipped late in the month")
         Dim after = PreviewPage(main)
-        Dim changed = 0
-        For x = 0 To after.Width - 1
-            For y = 0 To after.Height - 1
-                If after.GetPixel(x, y) <> before.GetPixel(x, y) Then changed += 1
-            Next
-        Next
-        Assert.True(changed > 50, changed & " pixels changed")
+        Dim typed = Changed(before, after)
+        Assert.True(typed > 50, typed & " pixels changed")
+        Sheet(main, "ScorecardCurrent").Cells("G4").Value = "Helper"
+        Assert.Equal(0, Changed(after, PreviewPage(main)))
         Assert.Empty(Messages)
     End Sub
 

@@ -115,6 +115,20 @@ Public Class ReportTests
         CloseProgram(main)
     End Sub
 
+    ''' <summary>Issue 19: without charts the print area ends with the table's last block.</summary>
+    <Fact>
+    Public Sub NoGraphsReportPreviewsItsTable()
+        Dim main As frmMain = Hand.OpenFilledScorecard()
+        main.ReportToolStripButton.PerformClick()
+        main.GraphsComboBox.SelectedItem = "No Graphs"
+        main.GenReportButton.PerformClick()
+        Dim before = PreviewPage(main)
+        Assert.Empty(Messages)
+        main.WorkbookView2.ActiveWorksheet.Cells("C16").Value = 1
+        Assert.NotEqual(0, Changed(before, PreviewPage(main)))
+        CloseProgram(main)
+    End Sub
+
     <Fact>
     Public Sub ReportChoicesFollowTheTickRulesAndPeriodClamps()
         Dim main As frmMain = Hand.OpenFilledScorecard()
