@@ -135,6 +135,8 @@ Public Class OutlookBar
         ' before the control loads.
         ArrButton = ButtonArrayList.ToArray(GetType(ButtonWithStyle))
         ArrLabel = LabelArrayList.ToArray(GetType(Label))
+        ' Laid out once now, as a bar shown at its final size gets no Resize after Load.
+        OutlookBar_Resize(Me, EventArgs.Empty)
     End Sub
 
     ''' <summary>

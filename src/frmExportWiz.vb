@@ -43,11 +43,16 @@ Public Class frmExportWiz
     Private workbook3 As SpreadsheetGear.IWorkbook
     Private WorkSheet3 As SpreadsheetGear.IWorksheet
     ''' <summary>
-    ''' All reset at the start of Finish; KPIID is both the loop variable and the input getformat
-    ''' reads, rowpos is the 1-based row of the current KPI's header, and reporttype is 0 for both
-    ''' figures, 1 for actual only, 2 for target only.
+    ''' All reset at the start of Finish; KPIID is the KPI number of the list item in hand and the
+    ''' input getformat reads, rowpos is the 1-based row of the current KPI's header, and
+    ''' reporttype is 0 for both figures, 1 for actual only, 2 for target only.
     ''' </summary>
     Private addrowODD, AddRowEven, NumberofCharts, rowpos, KPIID, reporttype As Integer
+    ''' <summary>
+    ''' The KPI number of each name in the list after "Select All", in list order, so a blank name
+    ''' between two KPIs does not shift the KPIID of the later ones.
+    ''' </summary>
+    Private KPINumbers As New List(Of Integer)
     ''' <summary>
     ''' Number format chosen by getformat for the KPI in KPIID and applied to that KPI's value
     ''' cells.
@@ -134,8 +139,8 @@ Public Class frmExportWiz
 
     ''' <summary>
     ''' Item 0 is "Select All", followed by each non-empty name in column A of ScorecardCurrent rows
-    ''' 4 to 23. btnFinish_Click treats a name's list position as its KPIID, so where a name lands
-    ''' here decides which historical column and Setup row it reads.
+    ''' 4 to 23. KPINumbers keeps each name's KPI number, which btnFinish_Click takes as its KPIID
+    ''' to read the historical column and Setup row.
     ''' </summary>
     Private Sub PopulateKPICheckedListBox()
 
@@ -152,6 +157,7 @@ Public Class frmExportWiz
 
                 If Not String.IsNullOrEmpty(KPIName) Then
                     KPICheckedListBox.Items.Add(KPIName)
+                    KPINumbers.Add(Row_Index - 2)
                 End If
             Next
 
@@ -393,9 +399,10 @@ Public Class frmExportWiz
 
             ' KPIID is a field, not a local, because getformat reads it to find the matching Setup
             ' row.
-            For KPIID = 1 To KPICheckedListBox.Items.Count - 1
-                If KPICheckedListBox.GetItemChecked(KPIID) = True Or selectallkpi = True Then
-                    kpiname = KPICheckedListBox.Items(KPIID).ToString
+            For ItemIndex = 1 To KPICheckedListBox.Items.Count - 1
+                If KPICheckedListBox.GetItemChecked(ItemIndex) = True Or selectallkpi = True Then
+                    kpiname = KPICheckedListBox.Items(ItemIndex).ToString
+                    KPIID = KPINumbers(ItemIndex - 1)
 
                     getformat()
 
@@ -417,7 +424,7 @@ Public Class frmExportWiz
                     ' each later period one column further right.
                     startpos = 3
 
-                    Dim strdate As String
+                    Dim strdate As Object
 
                     ' Period index k maps to historical row 11 + 4k, which holds the date in
                     ' column D and actual figures, while row 12 + 4k holds targets. KPI n is read
@@ -533,7 +540,7 @@ Public Class frmExportWiz
                     ' Excel rows 4, 9, 14 and so on.
                     rowpos = rowpos + 5
                 End If
-            Next KPIID
+            Next ItemIndex
 
             ' Sizes the label column B from row index 3 to one row past the next unused header,
             ' covering every written block.

@@ -98,7 +98,8 @@ Public Class frmImportWiz
             ' ends at the first block whose column-0 cell is empty.
             intRow = 3
             Do While (Not WorkSheet3.Cells(intRow, 0).Value Is Nothing)
-                ' Each block restarts the HistoricalData search at row 11.
+                ' Each block starts at row 11; the search below moves intStartRow to each
+                ' month's row.
                 intStartRow = 11
                 intYear = CInt(WorkSheet3.Cells(intRow, 0).Value)
                 ' The target column is 4 plus the block's number. For example, 3 gives column 7.
@@ -117,11 +118,10 @@ Public Class frmImportWiz
 
                     '    and match with the import format data
 
-                    For intSearchRow = intStartRow To 299 Step 4
+                    For intSearchRow = 11 To 299 Step 4
 
-                        ' HistoricalData dates sit in column 3 on rows 11, 15, …, 299. The search
-                        ' begins at the last matched row. If no row matches, intStartRow keeps its
-                        ' earlier value and the writes below go to that row.
+                        ' HistoricalData dates sit in column 3 on rows 11, 15, …, 299. Each month
+                        ' is searched from row 11, so the months may come in any order.
                         dtmSearchDate = AlterDateString(Trim(m_WorkbookView1.ActiveWorkbook.Worksheets("HistoricalData").Cells(intSearchRow, 3).Text))
 
                         If (dtmImpDate.Month = dtmSearchDate.Month And dtmImpDate.Year = dtmSearchDate.Year) Then
@@ -133,25 +133,28 @@ Public Class frmImportWiz
 
                     Next
 
-                    ' An Actual value goes to the matched row and a Target value to the row just
-                    ' below it.
-                    If (strImpProp = "Actual") Then
-                        '    set actual value to Historical Data
-                        m_WorkbookView1.ActiveWorkbook.Worksheets("HistoricalData").Cells(intStartRow, intcol).Value = WorkSheet3.Cells(intRow + 1, intMonthCol + 1).Value
-                        ' Sets the IsScoreCardModified flag that other code reads.
-                        IsScoreCardModified = True
-                    ElseIf (strImpProp = "Target") Then
-                        '    set target value to Historical Data
-                        m_WorkbookView1.ActiveWorkbook.Worksheets("HistoricalData").Cells(intStartRow + 1, intcol).Value = WorkSheet3.Cells(intRow + 1, intMonthCol + 1).Value
-                        IsScoreCardModified = True
-                    End If
+                    ' A month that matches no row of the history is skipped.
+                    If intSearchRow <= 299 Then
+                        ' An Actual value goes to the matched row and a Target value to the row just
+                        ' below it.
+                        If (strImpProp = "Actual") Then
+                            '    set actual value to Historical Data
+                            m_WorkbookView1.ActiveWorkbook.Worksheets("HistoricalData").Cells(intStartRow, intcol).Value = WorkSheet3.Cells(intRow + 1, intMonthCol + 1).Value
+                            ' Sets the IsScoreCardModified flag that other code reads.
+                            IsScoreCardModified = True
+                        ElseIf (strImpProp = "Target") Then
+                            '    set target value to Historical Data
+                            m_WorkbookView1.ActiveWorkbook.Worksheets("HistoricalData").Cells(intStartRow + 1, intcol).Value = WorkSheet3.Cells(intRow + 1, intMonthCol + 1).Value
+                            IsScoreCardModified = True
+                        End If
 
-                    ' The third row is used only when it is labelled Target. It then overwrites
-                    ' any target written from the second row.
-                    If (strLowProp = "Target") Then
-                        '    set target value to Historical Data
-                        m_WorkbookView1.ActiveWorkbook.Worksheets("HistoricalData").Cells(intStartRow + 1, intcol).Value = WorkSheet3.Cells(intRow + 2, intMonthCol + 1).Value
-                        IsScoreCardModified = True
+                        ' The third row is used only when it is labelled Target. It then overwrites
+                        ' any target written from the second row.
+                        If (strLowProp = "Target") Then
+                            '    set target value to Historical Data
+                            m_WorkbookView1.ActiveWorkbook.Worksheets("HistoricalData").Cells(intStartRow + 1, intcol).Value = WorkSheet3.Cells(intRow + 2, intMonthCol + 1).Value
+                            IsScoreCardModified = True
+                        End If
                     End If
 
                     intMonthCol = intMonthCol + 1

@@ -153,8 +153,8 @@ Partial Public Class frmMain
         Try
             ReportGroupBox.Enabled = False
             ExportGroupBox.Visible = False
-            ' Counters are reset so every run starts from the same state; KPIID is also the loop
-            ' variable below.
+            ' Counters are reset so every run starts from the same state; KPIID is set below to
+            ' the KPI number of each list item.
             addrowODD = 0
             AddRowEven = 0
             NumberofCharts = 0
@@ -174,7 +174,7 @@ Partial Public Class frmMain
             ' Protection is lifted so cells can be written; the sheet is protected again with the
             ' same password once the report is finished.
             WorkSheet2.Unprotect("<sheet-password>")
-            Dim CaptionText, Startperiod As String
+            Dim CaptionText As String, Startperiod As Object
             Dim referencemonth As Integer
             Dim value As Double
             Dim csatreportactual As Object
@@ -212,11 +212,12 @@ Partial Public Class frmMain
             End If
 
             ' Write data into temporary worksheet/spreadsheet
-            For KPIID = 1 To KPICheckedListBox.Items.Count - 1
-                ' Item index KPIID also selects the HistoricalData column: zero-based column 4 +
-                ' KPIID, so KPI 1 reads column E.
-                If KPICheckedListBox.GetItemChecked(KPIID) Or KPITotalIsChecked Then
-                    CaptionText = KPICheckedListBox.Items.Item(KPIID).ToString
+            For ItemIndex = 1 To KPICheckedListBox.Items.Count - 1
+                ' The item's KPI number also selects the HistoricalData column: zero-based column
+                ' 4 + KPIID, so KPI 1 reads column E.
+                If KPICheckedListBox.GetItemChecked(ItemIndex) Or KPITotalIsChecked Then
+                    CaptionText = KPICheckedListBox.Items.Item(ItemIndex).ToString
+                    KPIID = KPINumbers(ItemIndex - 1)
                     getformat()
                     WorkSheet2.Cells(rowpos - 1, 0).Value = CaptionText
                     WorkSheet2.Cells(rowpos - 1, 0).Select()
@@ -444,6 +445,7 @@ Partial Public Class frmMain
                     MessageBox.Show("There is no Microsoft PowerPoint application installed on the computer." + Chr(13) + Chr(10) + "Please, install Microsoft PowerPoint first.", MyAppInfo.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                     Exit Sub
                 End If
+                ExpKey.Close()
                 SaveFileDialog1.Title = "Export to PowerPoint"
                 SaveFileDialog1.InitialDirectory = My.Computer.FileSystem.SpecialDirectories.MyDocuments
 
@@ -461,6 +463,7 @@ Partial Public Class frmMain
                     MessageBox.Show("There is no Microsoft Excel application installed on the computer." + Chr(13) + Chr(10) + "Please, install Microsoft Excel first.", MyAppInfo.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                     Exit Sub
                 End If
+                ExpKey.Close()
                 SaveFileDialog1.Title = "Export to Excel"
                 SaveFileDialog1.InitialDirectory = My.Computer.FileSystem.SpecialDirectories.MyDocuments
 

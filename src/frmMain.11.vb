@@ -38,6 +38,7 @@ Partial Public Class frmMain
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error in ScoreWeightToolStripMenuItem_Click", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
+        frm.Dispose()
     End Sub
 
     ''' <summary>
@@ -160,10 +161,11 @@ Partial Public Class frmMain
             If ArrKPIChart Is Nothing Then
                 ArrKPIChart = New ArrayList
             End If
-            ' Live chart controls from the previous run are detached from the view before the
-            ' lists that track them are replaced.
+            ' Live chart controls from the previous run are detached from the view and disposed
+            ' before the lists that track them are replaced.
             For i = 0 To ArrKPIChart.Count - 1
                 WorkbookView4.Controls.Remove(ArrKPIChart(i))
+                ArrKPIChart(i).Dispose()
             Next
 
             ' The three ArrayLists stay index-aligned: entry i of each origin list belongs to
@@ -184,19 +186,21 @@ Partial Public Class frmMain
                 MSChart = CreateKPIChart()
 
                 If workbook.Worksheets("HistoricalData").Cells.Item(10, 4 + CurCol).Value Is Nothing Then
+                    MSChart.Dispose()
                     Exit While
                 End If
 
                 CurKPI = Trim(workbook.Worksheets("HistoricalData").Cells.Item(10, 4 + CurCol).Value.ToString())
 
                 If String.IsNullOrEmpty(CurKPI) Then
+                    MSChart.Dispose()
                     Exit While
                 End If
 
                 ' The number format of the KPI's column chooses the axis label format and the
                 ' multiplier applied to every plotted value. A currency format gives "C0" with
-                ' multiplier 1, a percent format gives "P0" with multiplier 100, and anything else
-                ' gives a plain format with multiplier 1.
+                ' multiplier 1, a percent format gives "P0" with multiplier 1 (P0 multiplies by 100
+                ' itself), and anything else gives a plain format with multiplier 1.
                 Format = GetFormat2(CurCol)
 
                 If Format.Contains("$") Then
@@ -204,7 +208,7 @@ Partial Public Class frmMain
                     StepFormat = 1
                 ElseIf Format.Contains("%") Then
                     CType(MSChart.ChartAreas("Default").AxisY, Dundas.Charting.WinControl.Axis).LabelStyle.Format = "P0"
-                    StepFormat = 100
+                    StepFormat = 1
                 Else
                     CType(MSChart.ChartAreas("Default").AxisY, Dundas.Charting.WinControl.Axis).LabelStyle.Format = ""
                     StepFormat = 1
@@ -462,6 +466,7 @@ Partial Public Class frmMain
                 If LCase(objFileInfo.Extension) <> ".ico" Then
                     icon = System.Drawing.Icon.ExtractAssociatedIcon(objFileInfo.FullName)
                     bmp = icon.ToBitmap()
+                    icon.Dispose()
                     objOutlookBar.AddButton(objFileInfo.FullName, System.IO.Path.GetFileNameWithoutExtension(objFileInfo.Name), bmp)
                 End If
             Next

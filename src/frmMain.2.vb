@@ -31,7 +31,8 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Runs in this order: offer to save the scorecard, then save the Tern1 editor content if it
-    ''' changed, then remove the decrypted copy. Each check is independent of the others.
+    ''' changed, then remove the decrypted copy. Cancel in the save prompt stops here, so the form
+    ''' stays open with its working copy.
     ''' </summary>
     Private Sub frmMain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
@@ -44,6 +45,7 @@ Partial Public Class frmMain
                 ' lets the close go ahead.
                 Case System.Windows.Forms.DialogResult.Cancel
                     e.Cancel = True
+                    Exit Sub
 
                 Case System.Windows.Forms.DialogResult.Yes
                     ' Yes reuses the Save menu handler, so closing saves exactly as the menu does.

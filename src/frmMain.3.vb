@@ -209,10 +209,10 @@ Partial Public Class frmMain
                             If String.IsNullOrEmpty(YAxisValue) Then
                                 Chart.Series("Series1").Points.AddXY(XAxisValue, 0)
                             Else
-                                ' Y is scaled by 100 here, so a cell holding 0.25 becomes a point
-                                ' of 25; text that is not numeric plots as 0.
+                                ' Y is plotted as read, so a cell holding 0.25 shows as 25 % on the
+                                ' P0 axis; text that is not numeric plots as 0.
                                 If IsNumeric(YAxisValue) Then
-                                    Chart.Series("Series1").Points.AddXY(XAxisValue, Double.Parse(YAxisValue) * 100)
+                                    Chart.Series("Series1").Points.AddXY(XAxisValue, Double.Parse(YAxisValue))
                                 Else
                                     Chart.Series("Series1").Points.AddXY(XAxisValue, 0)
                                 End If
@@ -232,7 +232,7 @@ Partial Public Class frmMain
                                 Chart.Series("Series1").Points.AddXY(XAxisValue, 0)
                             Else
                                 If IsNumeric(YAxisValue) Then
-                                    Chart.Series("Series1").Points.AddXY(XAxisValue, Double.Parse(YAxisValue) * 100)
+                                    Chart.Series("Series1").Points.AddXY(XAxisValue, Double.Parse(YAxisValue))
                                 Else
                                     Chart.Series("Series1").Points.AddXY(XAxisValue, 0)
                                 End If
@@ -250,9 +250,9 @@ Partial Public Class frmMain
                             YMultiplier = 1
                         ElseIf (FormatString.Contains("%")) Then
                             Chart.ChartAreas("Default").AxisY.LabelStyle.Format = "P0"
-                            ' With a percentage format the cell value is multiplied by 100 before
-                            ' plotting, e.g. 0.4 becomes a point of 40.
-                            YMultiplier = 100
+                            ' P0 multiplies by 100 itself, so the cell value is plotted as read,
+                            ' e.g. 0.4 shows as 40 %.
+                            YMultiplier = 1
                         Else
                             Chart.ChartAreas("Default").AxisY.LabelStyle.Format = ""
                             YMultiplier = 1
@@ -286,7 +286,7 @@ Partial Public Class frmMain
                             YMultiplier = 1
                         ElseIf (FormatString.Contains("%")) Then
                             Chart.ChartAreas("Default").AxisY.LabelStyle.Format = "P0"
-                            YMultiplier = 100
+                            YMultiplier = 1
                         Else
                             Chart.ChartAreas("Default").AxisY.LabelStyle.Format = ""
                             YMultiplier = 1
@@ -318,7 +318,7 @@ Partial Public Class frmMain
                             YMultiplier = 1
                         ElseIf (FormatString.Contains("%")) Then
                             Chart.ChartAreas("Default").AxisY.LabelStyle.Format = "P0"
-                            YMultiplier = 100
+                            YMultiplier = 1
                         Else
                             Chart.ChartAreas("Default").AxisY.LabelStyle.Format = ""
                             YMultiplier = 1

@@ -554,8 +554,7 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Lists the KPI names from ScorecardCurrent rows 3 to 22 in column 0 after a leading "Select
-    ''' All" entry; blank names are skipped, so list positions need not match KPI numbers when there
-    ''' are gaps.
+    ''' All" entry; blank names are skipped, so KPINumbers keeps the KPI number of each listed name.
     ''' </summary>
     Private Sub PopulateKPICheckedListBox()
 
@@ -565,6 +564,7 @@ Partial Public Class frmMain
             Dim str As String
 
             KPICheckedListBox.Items.Clear()
+            KPINumbers.Clear()
 
             KPICheckedListBox.Items.Add("Select All")
             For a = 3 To 22
@@ -573,6 +573,7 @@ Partial Public Class frmMain
 
                 If Not String.IsNullOrEmpty(str) Then
                     KPICheckedListBox.Items.Add(str)
+                    KPINumbers.Add(a - 2)
                 End If
             Next
             ' Only "Select All" starts checked; the KPI entries are added unchecked.

@@ -131,9 +131,9 @@ Partial Class frmMain
                         RepChart.ChartAreas("Default").AxisY.LabelStyle.Format = "C0"
                         _multi = 1
                     ElseIf NumberFormat.Contains("%") Then
-                        ' Percent cells are scaled by 100, so 0.25 is plotted as 25.
+                        ' Percent cells are plotted as read, so 0.25 shows as 25 % on the P0 axis.
                         RepChart.ChartAreas("Default").AxisY.LabelStyle.Format = "P0"
-                        _multi = 100
+                        _multi = 1
                     Else
                         RepChart.ChartAreas("Default").AxisY.LabelStyle.Format = ""
                         _multi = 1

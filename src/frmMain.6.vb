@@ -264,12 +264,9 @@ Partial Public Class frmMain
                     ' gives for the column number, plus the last row number.
                     WorkSheet2.PageSetup.PrintArea = "[" + workbook2.Name + "]" + WorkSheet2.Name + "!A1:" + ColumnToLetters(EndColOfReport) + CType(EndRowOfReport, String)
                 End If
-                ' The preview runs while the divider borders are removed, and they are put back
-                ' right after; if the preview throws, this restore is skipped.
+                ' The preview runs while the divider borders are removed, and the Finally block
+                ' puts them back, even if the preview throws.
                 WorkbookView2.PrintPreview()
-                'Restoring the page break lines
-                RestoreAllPageBreakLines()
-                'End Restoring the page break lines
             ElseIf ShowAllGrphsToolStripContainer.Visible = True Then
                 SetKPIChartShapeVisibility(True)
                 ' The KPI chart print area is built from its stored extents; no zoom or
@@ -281,6 +278,8 @@ Partial Public Class frmMain
         Catch ex As System.Exception
             System.Windows.Forms.MessageBox.Show(ex.Message, "Error in PrintPreviewToolStripMenuItem_Click", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error, System.Windows.Forms.MessageBoxDefaultButton.Button1)
         Finally
+            'Restoring the page break lines
+            If ReportTableLayoutPanel.Visible = True Then RestoreAllPageBreakLines()
             ' All four shape groups are hidden no matter which panel was printed, so none stays
             ' visible after a preview.
             SetShapeVisibility(False)
@@ -373,12 +372,9 @@ Partial Public Class frmMain
                     If EndColOfReport < 20 Then EndColOfReport = 20
                     WorkSheet2.PageSetup.PrintArea = "[" + workbook2.Name + "]" + WorkSheet2.Name + "!A1:" + ColumnToLetters(EndColOfReport) + CType(EndRowOfReport, String)
                 End If
-                ' The divider borders are put back only after printing returns; if printing
-                ' throws, this restore is skipped.
+                ' The divider borders are put back in the Finally block, even if printing
+                ' throws.
                 WorkbookView2.Print(True)
-                'Restoring the page break lines
-                RestoreAllPageBreakLines()
-                'End Restoring the page break lines
             ElseIf ShowAllGrphsToolStripContainer.Visible = True Then
                 SetKPIChartShapeVisibility(True)
                 WorkbookView4.ActiveWorkbook.ActiveWorksheet.PageSetup.PrintArea = "[" + WorkbookView4.ActiveWorkbook.Name + "]" + WorkbookView4.ActiveWorkbook.ActiveWorksheet.Name + "!A1:" + ColumnToLetters(EndColOfKPIChart) + CType(EndRowOfKPIChart, String)
@@ -387,6 +383,8 @@ Partial Public Class frmMain
         Catch ex As System.Exception
             System.Windows.Forms.MessageBox.Show(ex.Message, "Error in PrintToolStripMenuItem_Click", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error, System.Windows.Forms.MessageBoxDefaultButton.Button1)
         Finally
+            'Restoring the page break lines
+            If ReportTableLayoutPanel.Visible = True Then RestoreAllPageBreakLines()
             SetShapeVisibility(False)
             SetShapeG1Visibility(False)
             SetRepShapeVisibility(False)

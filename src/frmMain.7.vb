@@ -59,7 +59,7 @@ Partial Public Class frmMain
             Dim NewCellValue As String
 
             Select Case theRow
-                Case Is > 2, Is < 23
+                Case 3 To 22
                     If IsFromPaste Then
                         ' On paste the clipboard text is taken as the new value instead of the
                         ' cell's current content.
@@ -632,6 +632,7 @@ Partial Public Class frmMain
                     WorkbookView2.ActiveWorksheet.Protect("<sheet-password>")
                 End If
             End If
+            dlg.Dispose()
         Finally
             WorkbookView1.ReleaseLock()
             WorkbookView2.ReleaseLock()

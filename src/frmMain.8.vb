@@ -123,6 +123,7 @@ Partial Public Class frmMain
                 End If
             End If
         Finally
+            frm.Dispose()
             WorkbookView1.ReleaseLock()
         End Try
     End Sub

@@ -329,7 +329,7 @@ Partial Public Class frmMain
             Chart6.Location = New System.Drawing.Point(intTop1 - 129 * intColumn, intTop6 - 117 - 272)
         ElseIf intRow = 23 Then
             GaugeContainer1.Location = New System.Drawing.Point(intLeft1 - 129 * intColumn, intLeft2 - 117)
-            Chart5.Location = New System.Drawing.Point(intLeft1 - 2 - 129 * intColumn, intTop2 - 117 - 289)
+            Chart5.Location = New System.Drawing.Point(intLeft1 - 2 - 129 * intColumn, intTop2 - 117 - 288)
 
             ' At row 23 the charts subtract 117 + 288 = 405, so Chart2's Y is 432 - 405 = 27.
             Chart2.Location = New System.Drawing.Point(3 - 129 * intColumn, intTop3 - 117 - 288)

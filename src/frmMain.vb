@@ -93,6 +93,10 @@ Partial Public Class frmMain
     Private NumberofCharts As Integer
     Private rowpos As Integer
     Private KPIID As Integer
+    ''' <summary>
+    ''' The KPI number of each name in the report's KPI list after "Select All", in list order.
+    ''' </summary>
+    Private KPINumbers As New List(Of Integer)
     Private reporttype As Integer
     Private Formatstring As String
     Private RowCount As Integer

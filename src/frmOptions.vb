@@ -312,7 +312,8 @@ Public Class frmOptions
     ''' <summary>
     ''' AR1 holds 1 for default weights; btnOK_Click writes 2 for custom weights. Setting Checked
     ''' raises UseDefaultCheckBox_CheckedChanged only when the state actually changes from
-    ''' unchecked, and that handler is what fills the weight textboxes.
+    ''' unchecked, so for custom weights that handler, which fills the weight textboxes, is called
+    ''' directly.
     ''' </summary>
     Private Sub SetScoreWeightMode()
         m_WorkbookView.GetLock()
@@ -321,6 +322,7 @@ Public Class frmOptions
                 Me.UseDefaultCheckBox.Checked = True
             Else
                 Me.UseDefaultCheckBox.Checked = False
+                UseDefaultCheckBox_CheckedChanged(Me.UseDefaultCheckBox, EventArgs.Empty)
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error in PopulateScoreWeight", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)

@@ -85,10 +85,6 @@ Public Class frmPageSetup
     Private Sub btnOK_Click(sender As System.Object, e As System.EventArgs) Handles btnOK.Click
         m_WorkBookView.GetLock()
         Try
-            ' Header and footer text are written before validation, so they take effect even when
-            ' a numeric check below exits early.
-            CurWorkSheet.PageSetup.CenterHeader = HeaderTextBox.Text
-            CurWorkSheet.PageSetup.CenterFooter = FooterTextBox.Text
             'Validate settings for numeric values
             If IsNumeric(TopMarginTextBox.Text) = False Then
                 ' Each failed check warns, focuses the field, selects its text and exits, leaving
@@ -147,6 +143,10 @@ Public Class frmPageSetup
             End If
             'End of validation for numeric values
 
+            ' Header and footer text are written only after validation, so Cancel after a failed
+            ' check still leaves the sheet as it was.
+            CurWorkSheet.PageSetup.CenterHeader = HeaderTextBox.Text
+            CurWorkSheet.PageSetup.CenterFooter = FooterTextBox.Text
             CurWorkSheet.PageSetup.TopMargin = TopMarginTextBox.Text
             ' The margin text, already checked by IsNumeric, is converted to a number implicitly
             ' on assignment.

@@ -44,10 +44,12 @@ Public Class frmPasteSpecial
         OperationComboBox.SelectedIndex = 0
 
         ' Both boxes are already unchecked by the designer, so these assignments change nothing
-        ' and raise no CheckedChanged event; SkipBlankCells and TransposeCells keep whatever
-        ' values they held before the dialog opened.
+        ' and raise no CheckedChanged event; SkipBlankCells and TransposeCells are therefore set
+        ' back to match them here.
         SkipBlankCellsCheckBox.Checked = False
         TransposeCellsCheckBox.Checked = False
+        SkipBlankCells = False
+        TransposeCells = False
 
     End Sub
 

@@ -7,6 +7,8 @@ Public Class BulkTests
     <Fact>
     Public Sub DataViewChartsAndGaugeShowTheScorecardAndFollowAnEntry()
         Dim main As frmMain = Hand.OpenFilledScorecard()
+        ' Issue 23: Staff's figures are percents, charted as read on the P0 axis, like the % charts.
+        Sheet(main, "Setup").Cells(4, 5).Value = "percent"
         main.DataToolStripButton.PerformClick()
         Dim sc As SpreadsheetGear.IWorksheet = Sheet(main, "ScorecardCurrent")
         Assert.True({main.Chart2, main.Chart3, main.Chart4, main.Chart5, main.Chart6}.All(Function(c) c.Visible) AndAlso main.GaugeContainer1.Visible)
@@ -17,8 +19,8 @@ Public Class BulkTests
         Assert.Equal(Format(Today, "MMM-yy"), Hand.Points(main.Chart2, "Series1")(Today.Month - 1).Key)
         Dim sales = Function(c As Chart) Hand.Points(c, "Series1").Single(Function(p) p.Key = "Sales").Value
         Dim percent As Double = sales(main.Chart5)
-        Assert.Equal(100 * CDbl(sc.Cells("P47").Value), percent, 6)
-        Assert.Equal(100 * CDbl(sc.Cells("L47").Value), sales(main.Chart6), 6)
+        Assert.Equal(CDbl(sc.Cells("P47").Value), percent, 6)
+        Assert.Equal(CDbl(sc.Cells("L47").Value), sales(main.Chart6), 6)
         Dim gauge = main.GaugeContainer1.LinearGauges("Linear1Name").Pointers("Default")
         Assert.Equal(CDbl(sc.Cells("AP26").Value), gauge.Value)
         Dim before As Double = gauge.Value
@@ -86,6 +88,8 @@ Public Class BulkTests
     <Fact>
     Public Sub KpiChartsDrawEachKpiForEveryLengthAndModeThenHideReturns()
         Dim main As frmMain = Hand.OpenFilledScorecard()
+        ' Issue 23: Staff's percent figures are charted as read.
+        Sheet(main, "Setup").Cells(4, 5).Value = "percent"
         main.DataToolStripButton.PerformClick()
         main.ShowKPIChartsToolStripButton.PerformClick()
         Assert.Equal("Hide KPI Charts", main.ShowKPIChartsToolStripButton.Text)

@@ -251,6 +251,20 @@ Public Class DataTests
         Pick(v, "MonthCombo", Now.Month - 1)
         Assert.Equal("105", Sheet(main, "ScorecardCurrent").Cells(3, 1).Text)
         Assert.Empty(Messages)
+        ' Issue 23: boxes ticked and cancelled show unticked next time, and OK pastes as shown.
+        For Each ok In {False, True}
+            Steps.Enqueue(Sub(f)
+                              Dim d = CType(f, frmPasteSpecial)
+                              If ok Then
+                                  d.btnOK.PerformClick()
+                              Else
+                                  d.SkipBlankCellsCheckBox.Checked = True : d.TransposeCellsCheckBox.Checked = True
+                                  d.btnCancel.PerformClick()
+                              End If
+                          End Sub)
+            main.PasteSpecialToolStripMenuItem.PerformClick()
+        Next
+        Assert.False(SkipBlankCells Or TransposeCells)
     End Sub
 
     <Fact>

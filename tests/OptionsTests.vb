@@ -129,6 +129,15 @@ Public Class OptionsTests
         Assert.Empty(Messages)
         Assert.Equal(2, CInt(Cell(main, "ScorecardCurrent", "AR1")))
         Assert.Equal({50, 30, 20}, {"AM4", "AM5", "AM6"}.Select(Function(a) CInt(Cell(main, "ScorecardCurrent", a))))
+        ' Issue 23: opened again, the dialog shows the saved weights and OK keeps them.
+        Dim shown As String = Nothing
+        UseDialog(Of frmOptions)(main.ScoreWeightToolStripMenuItem,
+            Sub(o)
+                shown = String.Join(",", o.ScrWPanel.Controls.OfType(Of TextBox)().Take(3).Select(Function(b) b.Text)) & "=" & o.TotalTextBox.Text
+                o.btnOK.PerformClick()
+            End Sub)
+        Assert.Equal("50,30,20=100", shown)
+        Assert.Empty(Messages)
     End Sub
 
     <Fact>

@@ -68,9 +68,11 @@ Public Class ReportTests
             File.Delete(Picture(k))
         Next
         Dim main As frmMain = Hand.OpenFilledScorecard()
+        ' Issue 23: Staff stays KPI 3 with KPI 2 blank, and its percent figures are charted as read.
+        UserInput.Sheet(main, "Setup").Cells(3, 1).Value = "" : UserInput.Sheet(main, "Setup").Cells(4, 5).Value = "percent"
         main.ReportToolStripButton.PerformClick()
         Hand.ClickItem(main.KPICheckedListBox, 1)
-        Hand.ClickItem(main.KPICheckedListBox, 3)
+        Hand.ClickItem(main.KPICheckedListBox, 2)
         main.GenReportButton.PerformClick()
         Pump(200)
 
@@ -106,9 +108,12 @@ Public Class ReportTests
     <Fact>
     Public Sub VarianceShowsAsAPercentAndTheColumnNumberDoesNotShow()
         Dim main As frmMain = Hand.OpenFilledScorecard()
+        ' Issue 23: a history month held as a real date shows in the month format.
+        UserInput.Sheet(main, "HistoricalData").Cells(11, 3).Value = New Date(Today.Year - 1, 1, 1)
         main.ReportToolStripButton.PerformClick()
         main.GenReportButton.PerformClick()
         Dim sheet As SpreadsheetGear.IWorksheet = main.WorkbookView2.ActiveWorksheet
+        Assert.Equal(Format(New Date(Today.Year - 1, 1, 1), "MMM-yy"), sheet.Cells("C4").Text)
         Assert.Equal("67%", sheet.Cells("C7").Text)
         Assert.Equal(Color.White.ToArgb(), sheet.Cells("A2").Font.Color.ToArgb())
         Assert.Empty(Messages)

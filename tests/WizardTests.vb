@@ -45,6 +45,9 @@ Public Class WizardTests
         KeepingSettings(
             Sub()
                 Dim main As frmMain = ScorecardWithFigures(), xls As String = Path.Combine(NewFolder(), "T.xls")
+                ' Issue 23: KPI 4 after a blank KPI 3, and a history month held as a real date.
+                UserInput.Sheet(main, "Setup").Cells(5, 1).Value = "Staff" : History(main)(11, 8).Value = 40
+                History(main)(11, 3).Value = New Date(2025, 1, 1)
                 Export(main, 0, 2, xls)
                 Assert.Equal("Exported successfully!", Messages(0))
                 Assert.Equal(xls, ReadSettings("Settings.ini", "Application", "LastExportedXLSFilePath"))
@@ -56,6 +59,7 @@ Public Class WizardTests
                 Assert.Equal({"1", "Sales", "Jan-25", "Feb-25", "Mar-25", ""}, {"A4", "B4", "C4", "D4", "E4", "F4"}.Select(Function(a) sheet.Cells(a).Text))
                 Assert.Equal({"Actual", "Target", "2", "Margin"}, {"A5", "A6", "A9", "B9"}.Select(Function(a) sheet.Cells(a).Text))
                 Assert.Equal({100.0, 120.0, 7.0}, {"C5", "C6", "E10"}.Select(Function(a) CDbl(sheet.Cells(a).Value)))
+                Assert.Equal({"4", "Staff", "40"}, {"A14", "B14", "C15"}.Select(Function(a) sheet.Cells(a).Text))
                 Assert.False(sheet.Cells("D5").Locked)
                 Assert.True(sheet.Cells("B5").Locked)
             End Sub)
@@ -93,12 +97,17 @@ Public Class WizardTests
                 Dim book = SpreadsheetGear.Factory.GetWorkbook(xls, CultureInfo.CurrentCulture)
                 book.Worksheets(0).Cells("D5").Value = 150
                 book.Worksheets(0).Cells("E11").Value = 9
+                ' Issue 23: Sales' months put in reverse order, then a month the history lacks.
+                Dim cells = book.Worksheets(0).Cells
+                cells("C4").Value = "Mar-25" : cells("C5").Value = 0 : cells("C6").Value = 0
+                cells("E4").Value = "Jan-25" : cells("E5").Value = 100 : cells("E6").Value = 120
+                cells("F4").Value = "Jan-10" : cells("F5").Value = 999
                 book.Save()
                 Messages.Clear()
                 IsScoreCardModified = False
                 UseDialog(Of frmImportWiz)(main.ImportBulkDataToolStripMenuItem, Sub(w) w.btnOK.PerformClick())
                 Assert.Equal({"Imported successfully!"}, Messages)
-                Assert.Equal({100.0, 120.0, 150.0, 7.0, 9.0}, {History(main)(11, 5), History(main)(12, 5), History(main)(15, 5), History(main)(19, 6), History(main)(20, 6)}.Select(Function(c) CDbl(c.Value)))
+                Assert.Equal({100.0, 120.0, 150.0, 0.0, 7.0, 9.0}, {History(main)(11, 5), History(main)(12, 5), History(main)(15, 5), History(main)(19, 5), History(main)(19, 6), History(main)(20, 6)}.Select(Function(c) CDbl(c.Value)))
                 Assert.True(IsScoreCardModified)
             End Sub)
     End Sub
