@@ -6,7 +6,6 @@ Imports Microsoft.Win32
 Imports System.Math
 Imports System.Data.OleDb
 Imports PiracyDotNET
-Imports DotNetMagic2005
 Imports Crownwood.DotNetMagic.Controls
 Imports Crownwood.DotNetMagic.Forms
 

@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 Imports System.IO
 Imports SpreadsheetGear
-Imports SpreadsheetGear.Charting
+Imports SpreadsheetGear.Charts
 Imports Crownwood.DotNetMagic.Docking
 Imports Crownwood.DotNetMagic.Common
 Imports Crownwood.DotNetMagic.Controls
