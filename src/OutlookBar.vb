@@ -287,7 +287,7 @@ Public Class OutlookBar
         If Not _mouse_Wheel Is Nothing Then
             ' The MouseEventArgs travels on as EventArgs; the host can cast it back to read Delta
             ' and pass a direction to MouseWheelScroll.
-            _mouse_Wheel(sender, CType(e, EventArgs))
+            _mouse_Wheel(sender, e)
         End If
     End Sub
 

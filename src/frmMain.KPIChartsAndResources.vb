@@ -204,13 +204,13 @@ Partial Public Class frmMain
                 Format = GetFormat2(CurCol)
 
                 If Format.Contains("$") Then
-                    CType(MSChart.ChartAreas("Default").AxisY, Dundas.Charting.WinControl.Axis).LabelStyle.Format = "C0"
+                    MSChart.ChartAreas("Default").AxisY.LabelStyle.Format = "C0"
                     StepFormat = 1
                 ElseIf Format.Contains("%") Then
-                    CType(MSChart.ChartAreas("Default").AxisY, Dundas.Charting.WinControl.Axis).LabelStyle.Format = "P0"
+                    MSChart.ChartAreas("Default").AxisY.LabelStyle.Format = "P0"
                     StepFormat = 1
                 Else
-                    CType(MSChart.ChartAreas("Default").AxisY, Dundas.Charting.WinControl.Axis).LabelStyle.Format = ""
+                    MSChart.ChartAreas("Default").AxisY.LabelStyle.Format = ""
                     StepFormat = 1
                 End If
 
@@ -512,7 +512,7 @@ Partial Public Class frmMain
         Dim tabLeaf As Crownwood.DotNetMagic.Controls.TabGroupLeaf
         Dim buttons As Crownwood.DotNetMagic.Controls.ButtonWithStyle()
 
-        tabLeaf = CType(Me.TabbedGroups1.FirstLeaf, Crownwood.DotNetMagic.Controls.TabGroupLeaf)
+        tabLeaf = Me.TabbedGroups1.FirstLeaf
         If Not tabLeaf Is Nothing Then
             ' Cast tab page as type that we put into it
             objOutlookBar = CType(tabLeaf.TabPages(0).Control, OutlookBar)
@@ -546,7 +546,7 @@ Partial Public Class frmMain
         clickedTitleBar = CType(sender, Crownwood.DotNetMagic.Controls.TitleBar)
 
         ' For each tab group leaf
-        objTabLeaf = CType(Me.TabbedGroups1.FirstLeaf, Crownwood.DotNetMagic.Controls.TabGroupLeaf)
+        objTabLeaf = Me.TabbedGroups1.FirstLeaf
         While Not (objTabLeaf Is Nothing)
 
             ' Cast control as an outlook bar
@@ -554,7 +554,7 @@ Partial Public Class frmMain
 
             ' Bars are matched by equality of their title-bar Tags, not by reference, so bars
             ' sharing a Tag would all open together.
-            curTitleBar = CType(objOutlookBar.TitleBar, Crownwood.DotNetMagic.Controls.TitleBar)
+            curTitleBar = objOutlookBar.TitleBar
 
             ' Is this outlook bar clicked?
             If (curTitleBar.Tag = clickedTitleBar.Tag) Then

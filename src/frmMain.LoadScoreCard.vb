@@ -359,7 +359,7 @@ Partial Public Class frmMain
         If iColumn < 27 Then
             ColumnToLetters = Chr(64 + iColumn)
         Else
-            sFirstLetter = Chr(Int((iColumn - 1) \ 26) + 64)
+            sFirstLetter = Chr((iColumn - 1) \ 26 + 64)
             sSecondLetter = Chr((iColumn - 1) Mod 26 + 65)
             ColumnToLetters = sFirstLetter + sSecondLetter
         End If

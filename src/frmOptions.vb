@@ -491,7 +491,7 @@ Public Class frmOptions
 
         ' The "month-year" string is implicitly converted to a Date. With an FY year of 2012 the
         ' string carries 2007, and the list below then starts at that year.
-        Me.HDComboStartDate = CStr(Me.CurFYStartDate.Month) & "-" & CStr(Me.CurFYStartDate.Year - 5).ToString
+        Me.HDComboStartDate = CStr(Me.CurFYStartDate.Month) & "-" & CStr(Me.CurFYStartDate.Year - 5)
         With Me.HDYearComboBox
             .Items.Clear()
             For i = 0 To 5
@@ -574,7 +574,7 @@ Public Class frmOptions
             Me.CurHDStartDate = CDate(Me.HDMonthComboBox.SelectedItem.ToString() & "-" & HDYearComboBox.SelectedItem.ToString())
             ' Same month, five years after the HD start. For example, January 2010 gives an end
             ' year of 2015.
-            Dim HDEndDate As Date = CStr(Me.CurHDStartDate.Month) & "-" & CStr(Me.CurHDStartDate.Year + 5).ToString
+            Dim HDEndDate As Date = CStr(Me.CurHDStartDate.Month) & "-" & CStr(Me.CurHDStartDate.Year + 5)
 
             ' Four ordering rules follow: HD start is not after the FY start, HD start is not
             ' after the current date, HD start is not before HDComboStartDate, and the FY start is
