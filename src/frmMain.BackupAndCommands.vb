@@ -743,11 +743,11 @@ Partial Public Class frmMain
             tmpColIdx = WorkbookView2.ActiveCell.Column
 
             ' The break is applied to the whole row, so the active column does not matter.
-            WorkSheet2.Cells(tmpRowIdx, tmpColIdx).EntireRow.PageBreak = CType(1, PageBreak)
+            WorkSheet2.Cells(tmpRowIdx, tmpColIdx).EntireRow.PageBreak = PageBreak.Manual
             WorkSheet2.Unprotect("<sheet-password>")
             WorkSheet2.Cells(tmpRowIdx, 1).Font.Color = Color.White
             WorkSheet2.Cells(tmpRowIdx, 1).Value = "PB"
-            WorkSheet2.Cells(tmpRowIdx, tmpColIdx).EntireRow.Borders(CType(5, BordersIndex)).LineStyle = LineStyle.Double
+            WorkSheet2.Cells(tmpRowIdx, tmpColIdx).EntireRow.Borders(BordersIndex.EdgeTop).LineStyle = LineStyle.Double
             WorkSheet2.Protect("<sheet-password>")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error in InsertPageBreakToolStripMenuItem_Click", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
@@ -775,7 +775,7 @@ Partial Public Class frmMain
                     WorkSheet2.Unprotect("<sheet-password>")
                     WorkSheet2.Cells(tmpRowIdx, 1).Font.Color = Color.White
                     WorkSheet2.Cells(tmpRowIdx, 1).Value = ""
-                    WorkSheet2.Cells(tmpRowIdx, tmpColIdx).EntireRow.Borders(CType(5, BordersIndex)).LineStyle = LineStyle.None
+                    WorkSheet2.Cells(tmpRowIdx, tmpColIdx).EntireRow.Borders(BordersIndex.EdgeTop).LineStyle = LineStyle.None
                     WorkSheet2.Protect("<sheet-password>")
                 End If
             Catch ex As Exception

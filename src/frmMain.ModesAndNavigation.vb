@@ -41,9 +41,9 @@ Partial Public Class frmMain
             ' its size. A notch down (for example -120) scrolls by -1, and any other value,
             ' including 0, scrolls by +1.
             If Evt.Delta < 0 Then
-                CurOpenOutlookBar.MouseWheelScroll(-1)
+                CurOpenOutlookBar.MouseWheelScroll(WheelDirection.Down)
             Else
-                CurOpenOutlookBar.MouseWheelScroll(1)
+                CurOpenOutlookBar.MouseWheelScroll(WheelDirection.Up)
             End If
         End If
     End Sub
@@ -869,7 +869,7 @@ Partial Public Class frmMain
         NewFiles = di.GetFiles ' get all the files in the current path
         ' The same click, panel and wheel handlers are wired as on the other bars, so the rebuilt
         ' bar takes part in button pushing and wheel scrolling.
-        New_Bar = New OutlookBar(DirectoryNm, String.Empty, DirectoryNm, String.Empty, 0, AddressOf OnTitleClick, AddressOf OnButtonClick, AddressOf OnPanelClick, AddressOf OnMouse_Wheel)
+        New_Bar = New OutlookBar(DirectoryNm, String.Empty, DirectoryNm, String.Empty, ArrowButton.None, AddressOf OnTitleClick, AddressOf OnButtonClick, AddressOf OnPanelClick, AddressOf OnMouse_Wheel)
         New_Bar.TitleBar.ActAsButton = ActAsButton.JustArrow
         ' Records the new bar's fore colour in bk_ForeColorOfTitleBar, a field shared with the
         ' rest of the form.

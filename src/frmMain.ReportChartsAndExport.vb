@@ -62,14 +62,13 @@ Partial Class frmMain
             ' for 4 KPIs, 3 + 15 + 6 = 24.
             xLoc3 = 3 + (RowCount - 1) * 5 + 6
 
-            WorkSheet2.Cells(xLoc3, xLoc1).EntireRow.PageBreak = 1
+            WorkSheet2.Cells(xLoc3, xLoc1).EntireRow.PageBreak = SpreadsheetGear.PageBreak.Manual
             WorkSheet2.Cells(xLoc3, 1).Font.Color = System.Drawing.Color.White
             ' The marker text is white so it does not show on the sheet.
             WorkSheet2.Cells(xLoc3, 1).Value = "PB"
 
-            ' The border index and line style are given as raw numbers cast to the library's
-            ' enums.
-            WorkSheet2.Cells(xLoc3, xLoc1).EntireRow.Borders(CType(5, SpreadsheetGear.BordersIndex)).LineStyle = CType(6, SpreadsheetGear.LineStyle)
+            ' The marker row gets a double line along its top edge.
+            WorkSheet2.Cells(xLoc3, xLoc1).EntireRow.Borders(SpreadsheetGear.BordersIndex.EdgeTop).LineStyle = SpreadsheetGear.LineStyle.Double
 
             ' m counts bands started since the last page break and starts at 0.
             Dim m As Integer
@@ -166,7 +165,7 @@ Partial Class frmMain
                 ' the count restarts.
                 If xLoc1 = 1 And m = ileft Then
                     m = 0
-                    WorkSheet2.Cells(xLoc3, xLoc1).EntireRow.PageBreak = 1
+                    WorkSheet2.Cells(xLoc3, xLoc1).EntireRow.PageBreak = SpreadsheetGear.PageBreak.Manual
                 End If
                 Me.WorkbookView2.Controls.Add(RepChart)
                 ArrRepChart.Add(RepChart)

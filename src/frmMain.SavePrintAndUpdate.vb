@@ -293,7 +293,7 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Removes the border at index 5 on every report row marked "PB" in any letter case in column
+    ''' Removes the top border on every report row marked "PB" in any letter case in column
     ''' index 1, so page-break marker lines do not print.
     ''' </summary>
     Private Sub RemoveAllPageBreakLines()
@@ -303,7 +303,7 @@ Partial Public Class frmMain
         ' 0 or less does nothing.
         For intCol = 0 To EndRowOfReport - 1
             If UCase(WorkSheet2.Cells(intCol, 1).Value) = "PB" Then
-                WorkSheet2.Cells(intCol, 1).EntireRow.Borders(5).LineStyle = SpreadsheetGear.LineStyle.None
+                WorkSheet2.Cells(intCol, 1).EntireRow.Borders(SpreadsheetGear.BordersIndex.EdgeTop).LineStyle = SpreadsheetGear.LineStyle.None
             End If
         Next intCol
         ' The sheet is protected again with the same password, so it ends protected even if it
@@ -312,7 +312,7 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Mirror of RemoveAllPageBreakLines: marked rows get a continuous line at border index 5, and
+    ''' Mirror of RemoveAllPageBreakLines: marked rows get a continuous top border, and
     ''' the sheet is left protected.
     ''' </summary>
     Private Sub RestoreAllPageBreakLines()
@@ -320,7 +320,7 @@ Partial Public Class frmMain
         WorkSheet2.Unprotect("<sheet-password>")
         For intCol = 0 To EndRowOfReport - 1
             If UCase(WorkSheet2.Cells(intCol, 1).Value) = "PB" Then
-                WorkSheet2.Cells(intCol, 1).EntireRow.Borders(5).LineStyle = SpreadsheetGear.LineStyle.Continuous
+                WorkSheet2.Cells(intCol, 1).EntireRow.Borders(SpreadsheetGear.BordersIndex.EdgeTop).LineStyle = SpreadsheetGear.LineStyle.Continuous
             End If
         Next intCol
         WorkSheet2.Protect("<sheet-password>")
