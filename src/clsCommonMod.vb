@@ -5,14 +5,10 @@ Public Class clsCommonMod
     ''' target will not match the original file.
     ''' </summary>
     Public Shared Sub DecryptFile(ByVal SourceFilePath As String, ByVal TargetFilePath As String)
-        Dim crptin As Crypto.Algorithm
-        crptin = Crypto.Algorithm.Rijndael
-        Dim kkey As String
-        kkey = "FILE-ENCRYPTION-KEY-PLACEHOLDER"
         ' Crypto is configured through members set on the type itself, so all three settings must
         ' be in place before DecryptFile is called.
-        Crypto.EncryptionAlgorithm = crptin
-        Crypto.Key = kkey
+        Crypto.EncryptionAlgorithm = Crypto.Algorithm.Rijndael
+        Crypto.Key = "FILE-ENCRYPTION-KEY-PLACEHOLDER"
         Crypto.Encoding = Crypto.EncodingType.HEX
         Crypto.DecryptFile(SourceFilePath, TargetFilePath)
         Crypto.Clear()
@@ -23,12 +19,8 @@ Public Class clsCommonMod
     ''' only because it sets identical values.
     ''' </summary>
     Public Shared Sub EncryptFile(ByVal SourceFilePath As String, ByVal TargetFilePath As String)
-        Dim crptin As Crypto.Algorithm
-        crptin = Crypto.Algorithm.Rijndael
-        Dim kkey As String
-        kkey = "FILE-ENCRYPTION-KEY-PLACEHOLDER"
-        Crypto.EncryptionAlgorithm = crptin
-        Crypto.Key = kkey
+        Crypto.EncryptionAlgorithm = Crypto.Algorithm.Rijndael
+        Crypto.Key = "FILE-ENCRYPTION-KEY-PLACEHOLDER"
         Crypto.Encoding = Crypto.EncodingType.HEX
         Crypto.EncryptFile(SourceFilePath, TargetFilePath)
         Crypto.Clear()

@@ -95,8 +95,6 @@ Public Class frmExportWiz
     ''' the settings file.
     ''' </summary>
     Private Sub frmExportWiz_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim i_decrypt As String
-
         Me.Text = "Export Wizard"
 
         ' The checkbox captions use the configurable TermActual and TermTarget, the same terms
@@ -129,8 +127,7 @@ Public Class frmExportWiz
 
         ' The settings are decrypted into a per-version copy, and that copy is then deleted if
         ' present, so after Load only the encrypted Settings.ini remains on disk.
-        i_decrypt = Application.StartupPath & "\Settings.ini"
-        clsCommonMod.DecryptFile(i_decrypt, Decrypted_FileDir & "\" & VersionCode & "_Settings.ini")
+        clsCommonMod.DecryptFile(Application.StartupPath & "\Settings.ini", Decrypted_FileDir & "\" & VersionCode & "_Settings.ini")
 
         If System.IO.File.Exists(Decrypted_FileDir & "\" & VersionCode & "_Settings.ini") = True Then
             Kill(Decrypted_FileDir & "\" & VersionCode & "_Settings.ini")
@@ -176,7 +173,7 @@ Public Class frmExportWiz
     ''' </summary>
     Private Sub PopulateComboBoxesOfReport()
 
-        m_WorkbookView1.GetLock() : Dim i, LastColumnIndex As Integer : Dim PeriodName As String : Dim CurrentReportDate As Integer
+        m_WorkbookView1.GetLock() : Dim i, LastColumnIndex As Integer : Dim CurrentReportDate As Integer
 
         Try
             LastColumnIndex = m_WorkbookView1.ActiveWorkbook.Worksheets("HistoricalData").Cells(3, 4).Value
@@ -184,7 +181,7 @@ Public Class frmExportWiz
             StartPeriodComboBox.Items.Clear()
 
             For i = 11 To LastColumnIndex Step 4
-                PeriodName = m_WorkbookView1.ActiveWorkbook.Worksheets("HistoricalData").Cells(i, 3).Text : StartPeriodComboBox.Items.Add(PeriodName)
+                StartPeriodComboBox.Items.Add(m_WorkbookView1.ActiveWorkbook.Worksheets("HistoricalData").Cells(i, 3).Text)
             Next
             ' Start defaults to the earliest period.
             StartPeriodComboBox.SelectedIndex = 0
@@ -192,7 +189,7 @@ Public Class frmExportWiz
             EndPeriodComboBox.Items.Clear()
 
             For i = 11 To LastColumnIndex Step 4
-                PeriodName = m_WorkbookView1.ActiveWorkbook.Worksheets("HistoricalData").Cells(i, 3).Text : EndPeriodComboBox.Items.Add(PeriodName)
+                EndPeriodComboBox.Items.Add(m_WorkbookView1.ActiveWorkbook.Worksheets("HistoricalData").Cells(i, 3).Text)
             Next
 
             ' The end selection is derived from the same cell: (value - 12) / 4 is a Double
@@ -356,7 +353,7 @@ Public Class frmExportWiz
 
             Dim kpiname As String
 
-            Dim startpos As Long : Dim start, endloc As Integer
+            Dim startpos As Long : Dim start As Integer
 
             ' Must run before any WorkSheet3 access because it assigns workbook3 and WorkSheet3;
             ' it leaves the sheet protected, so it is unprotected here for writing.
@@ -415,24 +412,19 @@ Public Class frmExportWiz
                     WorkSheet3.Cells(rowpos - 1, 1).Font.Color = System.Drawing.Color.White
 
                     ' The period range is the same for every KPI and is re-read on each pass.
-                    start = StartPeriodComboBox.SelectedIndex
-                    SelectedIndexOfStartPeriod = start
-                    endloc = EndPeriodComboBox.SelectedIndex
-                    SelectedIndexOfEndPeriod = endloc
+                    SelectedIndexOfStartPeriod = StartPeriodComboBox.SelectedIndex
+                    SelectedIndexOfEndPeriod = EndPeriodComboBox.SelectedIndex
 
                     ' startpos is 1-based, so the first period goes into 0-based column 2 (C) and
                     ' each later period one column further right.
                     startpos = 3
-
-                    Dim strdate As Object
 
                     ' Period index k maps to historical row 11 + 4k, which holds the date in
                     ' column D and actual figures, while row 12 + 4k holds targets. KPI n is read
                     ' from column 4 + n. For example, k = 2 and KPIID = 3 read the date from D20,
                     ' the actual from H20 and the target from H21.
                     For start = SelectedIndexOfStartPeriod To SelectedIndexOfEndPeriod
-                        strdate = m_WorkbookView1.ActiveWorkbook.Worksheets("HistoricalData").Cells(12 + start * 4 - 1, 3).Value
-                        WorkSheet3.Cells(rowpos - 1, startpos - 1).Value = strdate
+                        WorkSheet3.Cells(rowpos - 1, startpos - 1).Value = m_WorkbookView1.ActiveWorkbook.Worksheets("HistoricalData").Cells(12 + start * 4 - 1, 3).Value
                         WorkSheet3.Cells(rowpos - 1, startpos - 1).NumberFormat = "mmm-yy"
                         WorkSheet3.Cells(rowpos - 1, startpos - 1).Interior.Color = System.Drawing.Color.FromArgb(96, 0, 128)
                         WorkSheet3.Cells(rowpos - 1, startpos - 1).Font.Size = 8
@@ -553,13 +545,10 @@ Public Class frmExportWiz
             ' Excel8 writes the 97-2003 .xls format offered by the save dialog filter.
             workbook3.SaveAs(SaveLocTextBox.Text, FileFormat.Excel8)
 
-            Dim i_decrypt As String
-
             ' The settings file is decrypted to a temporary copy, LastExportedXLSFilePath is
             ' written under [Application], the copy is encrypted back over Settings.ini, and the
             ' plain copy is deleted.
-            i_decrypt = Application.StartupPath & "\Settings.ini"
-            clsCommonMod.DecryptFile(i_decrypt, Decrypted_FileDir & "\" & VersionCode & "_Settings.ini")
+            clsCommonMod.DecryptFile(Application.StartupPath & "\Settings.ini", Decrypted_FileDir & "\" & VersionCode & "_Settings.ini")
             INIAcc.INIWrite(Decrypted_FileDir & "\" & VersionCode & "_Settings.ini", "Application", "LastExportedXLSFilePath", SaveLocTextBox.Text)
             clsCommonMod.EncryptFile(Decrypted_FileDir & "\" & VersionCode & "_Settings.ini", Application.StartupPath & "\Settings.ini")
 
@@ -595,12 +584,11 @@ Public Class frmExportWiz
     Private Sub getformat()
         m_WorkbookView1.GetLock()
 
-        Dim j As Integer : Dim TypeData, KPIFormat As String
+        Dim TypeData, KPIFormat As String
 
         Try
-            j = KPIID
-            TypeData = m_WorkbookView1.ActiveWorkbook.Worksheets("Setup").Cells((j + 1), 5).Value
-            KPIFormat = m_WorkbookView1.ActiveWorkbook.Worksheets("Setup").Cells((j + 1), 6).Value
+            TypeData = m_WorkbookView1.ActiveWorkbook.Worksheets("Setup").Cells((KPIID + 1), 5).Value
+            KPIFormat = m_WorkbookView1.ActiveWorkbook.Worksheets("Setup").Cells((KPIID + 1), 6).Value
 
             Select Case TypeData
                 Case "currency"

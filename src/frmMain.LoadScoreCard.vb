@@ -428,8 +428,7 @@ Partial Public Class frmMain
                 Select Case thisGaugeContainer.Name
 
                     Case "GaugeContainer1"
-                        Dim ThisLinearScale As Dundas.Gauges.WinControl.LinearGauge = thisGaugeContainer.LinearGauges.Item("Linear1Name")
-                        ThisLinearScale.Pointers.Item("Default").Value = CDbl(WorkSheet.Cells("AP26").Value)
+                        thisGaugeContainer.LinearGauges.Item("Linear1Name").Pointers.Item("Default").Value = CDbl(WorkSheet.Cells("AP26").Value)
 
                 End Select
 

@@ -388,16 +388,11 @@ Partial Class frmMain
         Me.WorkbookView1.GetLock()
         Try
 
-            Dim RowIndex As Integer
             Dim unit As String
             Dim preci As String
 
-            RowIndex = KPIID
-            Dim strUnit As String = CStr(workbook.Worksheets("Setup").Cells(RowIndex + 1, 5).Value)
-            Dim strPreci As String = CStr(workbook.Worksheets("Setup").Cells(RowIndex + 1, 6).Value)
-
-            unit = strUnit
-            preci = strPreci
+            unit = CStr(workbook.Worksheets("Setup").Cells(KPIID + 1, 5).Value)
+            preci = CStr(workbook.Worksheets("Setup").Cells(KPIID + 1, 6).Value)
 
             '--this part gets the formatstring for the chart y axis
             Select Case unit
@@ -451,16 +446,11 @@ Partial Class frmMain
         Me.WorkbookView1.GetLock()
         Try
 
-            Dim RowIndex As Integer
             Dim unit As String
             Dim preci As String
 
-            RowIndex = KPIIdx
-            Dim strUnit As String = CStr(workbook.Worksheets("Setup").Cells(RowIndex + 1, 5).Value)
-            Dim strPreci As String = CStr(workbook.Worksheets("Setup").Cells(RowIndex + 1, 6).Value)
-
-            unit = strUnit
-            preci = strPreci
+            unit = CStr(workbook.Worksheets("Setup").Cells(KPIIdx + 1, 5).Value)
+            preci = CStr(workbook.Worksheets("Setup").Cells(KPIIdx + 1, 6).Value)
 
             Select Case unit
                 Case "currency"

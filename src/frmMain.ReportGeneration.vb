@@ -174,7 +174,7 @@ Partial Public Class frmMain
             ' Protection is lifted so cells can be written; the sheet is protected again with the
             ' same password once the report is finished.
             WorkSheet2.Unprotect("<sheet-password>")
-            Dim CaptionText As String, Startperiod As Object
+            Dim CaptionText As String
             Dim referencemonth As Integer
             Dim value As Double
             Dim csatreportactual As Object
@@ -241,8 +241,7 @@ Partial Public Class frmMain
                         ' HistoricalData holds four rows per period: the actual at zero-based row
                         ' 11 + 4 * Index (with its date in column D), and the target on the row
                         ' below. For Index 2 these are rows 19 and 20.
-                        Startperiod = workbook.Worksheets("HistoricalData").Cells(12 + 4 * Index - 1, 3).Value
-                        WorkSheet2.Cells((rowpos - 1), col - 1).Value = Startperiod
+                        WorkSheet2.Cells((rowpos - 1), col - 1).Value = workbook.Worksheets("HistoricalData").Cells(12 + 4 * Index - 1, 3).Value
                         WorkSheet2.Cells((rowpos - 1), col - 1).Select()
                         WorkSheet2.Cells((rowpos - 1), col - 1).NumberFormat = "mmm-yy"
                         WorkSheet2.Cells((rowpos - 1), col - 1).Font.Bold = True
