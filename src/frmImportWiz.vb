@@ -88,7 +88,7 @@ Public Class frmImportWiz
 
             'search KPI from the table
             Dim strImpProp, strLowProp As String
-            Dim intcol, intMonthCol, intRow, intYear, intSearchRow As Integer
+            Dim intcol, intMonthCol, intRow, intKPIID, intSearchRow As Integer
             Dim dtmImpDate, dtmSearchDate As Date
             Dim intStartRow As Integer
 
@@ -101,9 +101,9 @@ Public Class frmImportWiz
                 ' Each block starts at row 11; the search below moves intStartRow to each
                 ' month's row.
                 intStartRow = 11
-                intYear = CInt(WorkSheet3.Cells(intRow, 0).Value)
-                ' The target column is 4 plus the block's number. For example, 3 gives column 7.
-                intcol = 4 + intYear
+                intKPIID = CInt(WorkSheet3.Cells(intRow, 0).Value)
+                ' The target column is 4 plus the block's KPI number. For example, 3 gives column 7.
+                intcol = 4 + intKPIID
                 intMonthCol = 1
 
                 strImpProp = Trim(WorkSheet3.Cells(intRow + 1, intMonthCol - 1).Text)

@@ -81,17 +81,17 @@ Partial Public Class frmMain
         Dim MSChart As Dundas.Charting.WinControl.Chart
         Dim MemoryPtr As System.IO.MemoryStream
         Dim objGroupWindowInfo As IWorksheetWindowInfo
-        Dim CurRow As Integer
-        Dim LastMonth As Date
+        Dim CurPeriod As Integer
+        Dim FirstHistoryMonth As Date
         Dim CurCol As Integer
-        Dim StepFormat As Integer
+        Dim ValueMultiplier As Integer
         Dim CurShape As IShape
         Dim CurShapeTopLeft_X As Double
         Dim CurShapeTopLeft_Y As Double
         Dim CurShapeWidth As Integer
         Dim CurShapeHeight As Integer
         Dim CurKPINoOfMonths As Integer
-        Dim CurKPITotalNoOfMonths As Integer
+        Dim StartPeriodOffset As Integer
 
         Dim Format As String = String.Empty
 
@@ -107,7 +107,7 @@ Partial Public Class frmMain
             CurKPINoOfMonths = (ShowKPIChartsToolStripComboBox.SelectedIndex + 1) * 3
             ' C11 of HistoricalData holds the label of the earliest period. It is the zero point
             ' from which every period offset below is counted.
-            LastMonth = AlterDateString(workbook.Worksheets("HistoricalData").Cells.Item(11, 3).Text)
+            FirstHistoryMonth = AlterDateString(workbook.Worksheets("HistoricalData").Cells.Item(11, 3).Text)
             ScorecardMonth_InString = workbook.Worksheets("ScorecardCurrent").Cells.Item(5, 23).Value
             ScorecardYear = workbook.Worksheets("ScorecardCurrent").Cells.Item(2, 23).Value
             ' The scorecard month is rebuilt from the month text in W5 and the year in W2, joined
@@ -118,20 +118,20 @@ Partial Public Class frmMain
             ' historical period there is no data for it, so the user is told and the routine
             ' stops.
             CurMonth = ScorecardMonth.AddMonths(-1 * CurKPINoOfMonths)
-            If CurMonth < LastMonth Then
+            If CurMonth < FirstHistoryMonth Then
                 MessageBox.Show("The months before the Historical Data period cannot be showed.", MyAppInfo.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                 ShowKPIChartsToolStripButton_Click(Me, EventArgs.Empty)
                 Exit Sub
             End If
 
-            ' Both dates become month offsets from LastMonth and serve as the inclusive bounds of
-            ' the plotting loop. Example: LastMonth is January 2010, the scorecard month is June
-            ' 2011 and six months are selected. CurMonth is then December 2010, the start offset
-            ' is 11 and the end offset is 17, so rows 55 to 79 are read and seven points are
-            ' plotted per series.
-            CurKPITotalNoOfMonths = DateDiff(DateInterval.Month, LastMonth, CurMonth)
+            ' Both dates become month offsets from FirstHistoryMonth and serve as the inclusive
+            ' bounds of the plotting loop. Example: FirstHistoryMonth is January 2010, the scorecard
+            ' month is June 2011 and six months are selected. CurMonth is then December 2010, the
+            ' start offset is 11 and the end offset is 17, so rows 55 to 79 are read and seven
+            ' points are plotted per series.
+            StartPeriodOffset = DateDiff(DateInterval.Month, FirstHistoryMonth, CurMonth)
 
-            CurKPINoOfMonths = DateDiff(DateInterval.Month, LastMonth, ScorecardMonth)
+            CurKPINoOfMonths = DateDiff(DateInterval.Month, FirstHistoryMonth, ScorecardMonth)
 
             ' This is the sheet-grid slot of the next picture: column 1 or 6, starting at row 2.
             ' Fractional offsets from it are used when converting to points below.
@@ -205,13 +205,13 @@ Partial Public Class frmMain
 
                 If Format.Contains("$") Then
                     MSChart.ChartAreas("Default").AxisY.LabelStyle.Format = "C0"
-                    StepFormat = 1
+                    ValueMultiplier = 1
                 ElseIf Format.Contains("%") Then
                     MSChart.ChartAreas("Default").AxisY.LabelStyle.Format = "P0"
-                    StepFormat = 1
+                    ValueMultiplier = 1
                 Else
                     MSChart.ChartAreas("Default").AxisY.LabelStyle.Format = ""
-                    StepFormat = 1
+                    ValueMultiplier = 1
                 End If
 
                 ' The mode combo decides which series get filled: 0 fills only Series1, 1 fills
@@ -235,15 +235,15 @@ Partial Public Class frmMain
                 ' in column C, the first value is on the period's own row and the second value is
                 ' one row below. Offset 2, for example, reads its label from C19 and its values
                 ' from rows 19 and 20.
-                For CurRow = CurKPITotalNoOfMonths To CurKPINoOfMonths
+                For CurPeriod = StartPeriodOffset To CurKPINoOfMonths
 
-                    CurTitle = workbook.Worksheets("HistoricalData").Cells(11 + CurRow * 4, 3).Text
+                    CurTitle = workbook.Worksheets("HistoricalData").Cells(11 + CurPeriod * 4, 3).Text
 
                     ' Every value follows the same rule: an empty or non-numeric cell plots as 0,
-                    ' and otherwise the parsed number times StepFormat is plotted. A missing month
-                    ' therefore shows as a drop to zero rather than a gap.
+                    ' and otherwise the parsed number times ValueMultiplier is plotted. A missing
+                    ' month therefore shows as a drop to zero rather than a gap.
                     If ShowKPIChartsModeToolStripComboBox.SelectedIndex = 0 Then
-                        CurValue_InString = workbook.Worksheets("HistoricalData").Cells(11 + CurRow * 4, 4 + CurCol).Value
+                        CurValue_InString = workbook.Worksheets("HistoricalData").Cells(11 + CurPeriod * 4, 4 + CurCol).Value
                         If String.IsNullOrEmpty(CurValue_InString) Then
                             CurValue = 0
                         ElseIf (IsNumeric(CurValue_InString)) Then
@@ -251,10 +251,10 @@ Partial Public Class frmMain
                         Else
                             CurValue = 0
                         End If
-                        MSChart.Series.Item("Series1").Points.AddXY(CurTitle, CurValue * StepFormat)
+                        MSChart.Series.Item("Series1").Points.AddXY(CurTitle, CurValue * ValueMultiplier)
                     ElseIf ShowKPIChartsModeToolStripComboBox.SelectedIndex = 1 Then
                         ' Mode 1 reads only the second row of each period, into Series2.
-                        CurValue_InString = workbook.Worksheets("HistoricalData").Cells(12 + CurRow * 4, 4 + CurCol).Value
+                        CurValue_InString = workbook.Worksheets("HistoricalData").Cells(12 + CurPeriod * 4, 4 + CurCol).Value
                         If String.IsNullOrEmpty(CurValue_InString) Then
                             CurValue = 0
                         ElseIf (IsNumeric(CurValue_InString)) Then
@@ -262,10 +262,10 @@ Partial Public Class frmMain
                         Else
                             CurValue = 0
                         End If
-                        MSChart.Series.Item("Series2").Points.AddXY(CurTitle, CurValue * StepFormat)
+                        MSChart.Series.Item("Series2").Points.AddXY(CurTitle, CurValue * ValueMultiplier)
                     ElseIf ShowKPIChartsModeToolStripComboBox.SelectedIndex = 2 Then
                         ' Mode 2 plots both rows of the same period side by side.
-                        CurValue_InString = workbook.Worksheets("HistoricalData").Cells(11 + CurRow * 4, 4 + CurCol).Value
+                        CurValue_InString = workbook.Worksheets("HistoricalData").Cells(11 + CurPeriod * 4, 4 + CurCol).Value
                         If String.IsNullOrEmpty(CurValue_InString) Then
                             CurValue = 0
                         ElseIf (IsNumeric(CurValue_InString)) Then
@@ -273,9 +273,9 @@ Partial Public Class frmMain
                         Else
                             CurValue = 0
                         End If
-                        MSChart.Series.Item("Series1").Points.AddXY(CurTitle, CurValue * StepFormat)
+                        MSChart.Series.Item("Series1").Points.AddXY(CurTitle, CurValue * ValueMultiplier)
 
-                        CurValue_InString = workbook.Worksheets("HistoricalData").Cells(12 + CurRow * 4, 4 + CurCol).Value
+                        CurValue_InString = workbook.Worksheets("HistoricalData").Cells(12 + CurPeriod * 4, 4 + CurCol).Value
                         If String.IsNullOrEmpty(CurValue_InString) Then
                             CurValue = 0
                         ElseIf (IsNumeric(CurValue_InString)) Then
@@ -283,12 +283,12 @@ Partial Public Class frmMain
                         Else
                             CurValue = 0
                         End If
-                        MSChart.Series.Item("Series2").Points.AddXY(CurTitle, CurValue * StepFormat)
+                        MSChart.Series.Item("Series2").Points.AddXY(CurTitle, CurValue * ValueMultiplier)
 
                     ElseIf ShowKPIChartsModeToolStripComboBox.SelectedIndex = 3 Then
                         ' Mode 3 plots the period's first-row value against the same KPI's
                         ' first-row value twelve periods earlier.
-                        CurValue_InString = workbook.Worksheets("HistoricalData").Cells(11 + CurRow * 4, 4 + CurCol).Value
+                        CurValue_InString = workbook.Worksheets("HistoricalData").Cells(11 + CurPeriod * 4, 4 + CurCol).Value
                         If String.IsNullOrEmpty(CurValue_InString) Then
                             CurValue = 0
                         ElseIf (IsNumeric(CurValue_InString)) Then
@@ -296,13 +296,13 @@ Partial Public Class frmMain
                         Else
                             CurValue = 0
                         End If
-                        MSChart.Series.Item("Series1").Points.AddXY(CurTitle, CurValue * StepFormat)
+                        MSChart.Series.Item("Series1").Points.AddXY(CurTitle, CurValue * ValueMultiplier)
 
                         ' Going back 48 rows is 12 periods of four rows each. For offsets 0 to 11
                         ' this lands above row 11, the first data row, so those periods plot 0.
                         ' Example: offset 15 reads row 71 and compares it with row 23, which is
                         ' offset 3.
-                        Dim TmpInnerRow As Integer = 11 + CurRow * 4 - 48
+                        Dim TmpInnerRow As Integer = 11 + CurPeriod * 4 - 48
                         If TmpInnerRow < 11 Then
                             CurValue_InString = ""
                         Else
@@ -315,7 +315,7 @@ Partial Public Class frmMain
                         Else
                             CurValue = 0
                         End If
-                        MSChart.Series.Item("Series2").Points.AddXY(CurTitle, CurValue * StepFormat)
+                        MSChart.Series.Item("Series2").Points.AddXY(CurTitle, CurValue * ValueMultiplier)
 
                     End If
 
@@ -416,8 +416,8 @@ Partial Public Class frmMain
         Dim strName As String
         Dim icon As System.Drawing.Icon
         Dim bmp As System.Drawing.Bitmap
-        Dim TempTor As Integer
-        Dim TempTor2 As Integer
+        Dim dirIndex As Integer
+        Dim fileIndex As Integer
         Dim tabLeaf As Crownwood.DotNetMagic.Controls.TabGroupLeaf = Nothing
 
         ' The Templates folder sits next to the executable. If it is absent, GetDirectories throws
@@ -438,11 +438,11 @@ Partial Public Class frmMain
 
         ' Index -1 stands for the root folder, whose files were read above. Indexes 0 and up
         ' switch to each subfolder and its own files; files in deeper subfolders are never listed.
-        For TempTor = -1 To arrDirs.Length - 1
-            If TempTor = -1 Then
+        For dirIndex = -1 To arrDirs.Length - 1
+            If dirIndex = -1 Then
                 strName = "Templates"
             Else
-                objDirInfo = arrDirs.GetValue(TempTor)
+                objDirInfo = arrDirs.GetValue(dirIndex)
                 strName = objDirInfo.Name
                 arrFiles = objDirInfo.GetFiles()
             End If
@@ -457,8 +457,8 @@ Partial Public Class frmMain
 
 
             ' Add icon for each file
-            For TempTor2 = 0 To arrFiles.Length - 1
-                objFileInfo = arrFiles.GetValue(TempTor2)
+            For fileIndex = 0 To arrFiles.Length - 1
+                objFileInfo = arrFiles.GetValue(fileIndex)
                 ' .ico files are skipped. Every other file gets a button showing its associated
                 ' shell icon and its name without the extension, with the full path as the first
                 ' argument; OnButtonClick treats the clicked button's Tag as the path of the file
@@ -590,7 +590,7 @@ Partial Public Class frmMain
 
 
         Dim FramerControl As AxDSOFramer.AxFramerControl
-        Dim WBQQ As System.Windows.Forms.WebBrowser
+        Dim BrowserControl As System.Windows.Forms.WebBrowser
         Dim WebUrl As String
         Dim j As Integer
         Dim k As Integer
@@ -628,9 +628,9 @@ Partial Public Class frmMain
                         FramerControl = CType(cCtrl, AxDSOFramer.AxFramerControl)
                         FramerControl.Close()
                     ElseIf cCtrl.Tag = "WebBrowser1" Then
-                        WBQQ = CType(cCtrl, System.Windows.Forms.WebBrowser)
+                        BrowserControl = CType(cCtrl, System.Windows.Forms.WebBrowser)
 
-                        WBQQ.Navigate(Application.StartupPath & "\blank.htm")
+                        BrowserControl.Navigate(Application.StartupPath & "\blank.htm")
                     End If
                 End If
             Next
