@@ -105,7 +105,7 @@ Partial Public Class frmMain
     Private Sub AdjustBackupDirSize(ByVal BkUpFileDir As String)
         Dim lv As ListView
         Dim itmX As ListViewItem
-        Dim lvw As ListViewColumnSorter
+        Dim lvwColumnSorter As ListViewColumnSorter
         Dim dInfo As DirectoryInfo
         Dim fInfo As FileInfo
         Dim fInfoItems As FileInfo()
@@ -119,8 +119,8 @@ Partial Public Class frmMain
             lv = New ListView
             ' A ListView sorts only once it has a window handle; this one is never shown.
             lv.CreateControl()
-            lvw = New ListViewColumnSorter()
-            lv.ListViewItemSorter = lvw
+            lvwColumnSorter = New ListViewColumnSorter()
+            lv.ListViewItemSorter = lvwColumnSorter
             lv.Sorting = SortOrder.Ascending
             lv.AutoArrange = True
             With lv
@@ -157,8 +157,8 @@ Partial Public Class frmMain
             Next
             ' Sorts on the third column, the creation time, ascending, so deletion starts at the
             ' front of that order.
-            lvw.SortColumn = 2
-            lvw.SortOrder = SortOrder.Ascending
+            lvwColumnSorter.SortColumn = 2
+            lvwColumnSorter.SortOrder = SortOrder.Ascending
             lv.Sort()
 
             idx = 0
@@ -420,7 +420,7 @@ Partial Public Class frmMain
     ''' column count stored in Setup, and the top 11 rows are frozen.
     ''' </summary>
     Private Sub BulkToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BulkToolStripButton.Click, BulkToolStripMenuItem.Click
-        Dim tmpColIdx As Integer
+        Dim tmpColCount As Integer
 
         ConfigMainForm(ProgramMode.BULK)
         ShowKPIChartsToolStripComboBox.SelectedIndex = 3
@@ -429,10 +429,10 @@ Partial Public Class frmMain
         WorkbookView1.GetLock()
         Try
             ' Zero-based, so this reads Setup!V23. That value is used as a column count.
-            tmpColIdx = CInt(workbook.Worksheets("Setup").Cells(22, 21).Value)
+            tmpColCount = CInt(workbook.Worksheets("Setup").Cells(22, 21).Value)
 
             ' Range always runs down to row 299 and extends 5 columns past the stored count.
-            MaxRange = "A1:" & ColumnToLetters(tmpColIdx + 5) & "299"
+            MaxRange = "A1:" & ColumnToLetters(tmpColCount + 5) & "299"
             WorkbookView1.DisplayReference = "[" & workbook.Name & "]HistoricalData!" & MaxRange
             WorkbookView1.ExtraColor = System.Drawing.Color.Gray
             WorkbookView1.ActiveWorksheet = workbook.Worksheets("HistoricalData")
@@ -443,19 +443,19 @@ Partial Public Class frmMain
             ' Wider sheets print smaller and get a horizontal scroll bar. For example, a count of
             ' 15 gives zoom 70 with a scroll bar, 11 gives 90, and 10 or less gives 100 with no
             ' scroll bar.
-            If tmpColIdx >= 20 Then
+            If tmpColCount >= 20 Then
                 WBWindowInfo.DisplayHorizontalScrollBar = True
                 WorkSheet.PageSetup.Zoom = 55
-            ElseIf (tmpColIdx >= 17 And tmpColIdx < 20) Then
+            ElseIf (tmpColCount >= 17 And tmpColCount < 20) Then
                 WBWindowInfo.DisplayHorizontalScrollBar = True
                 WorkSheet.PageSetup.Zoom = 60
-            ElseIf (tmpColIdx >= 14 And tmpColIdx < 17) Then
+            ElseIf (tmpColCount >= 14 And tmpColCount < 17) Then
                 WBWindowInfo.DisplayHorizontalScrollBar = True
                 WorkSheet.PageSetup.Zoom = 70
-            ElseIf (tmpColIdx >= 12 And tmpColIdx < 14) Then
+            ElseIf (tmpColCount >= 12 And tmpColCount < 14) Then
                 WBWindowInfo.DisplayHorizontalScrollBar = True
                 WorkSheet.PageSetup.Zoom = 80
-            ElseIf (tmpColIdx >= 11 And tmpColIdx < 12) Then
+            ElseIf (tmpColCount >= 11 And tmpColCount < 12) Then
                 WBWindowInfo.DisplayHorizontalScrollBar = True
                 WorkSheet.PageSetup.Zoom = 90
             Else

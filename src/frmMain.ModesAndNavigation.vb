@@ -161,10 +161,10 @@ Partial Public Class frmMain
         Loop
 
         ' Select the page with the pushed in button
-        Dim afs As OutlookBar = CType(CurTabGp.TabPages(0).Control, OutlookBar)
+        Dim Cur_Bar As OutlookBar = CType(CurTabGp.TabPages(0).Control, OutlookBar)
         ' This reuses the title-click handler, so the bar holding the pushed button opens just as
         ' if the user had clicked its title.
-        OnTitleClick(afs.TitleBar, System.EventArgs.Empty)
+        OnTitleClick(Cur_Bar.TitleBar, System.EventArgs.Empty)
 
         ' is automatic scroll enabled
         If Me.DoAutomaticScroll Then
@@ -172,7 +172,7 @@ Partial Public Class frmMain
             ' Up and Down handlers set it, so a plain button click does not scroll the bar.
             Me.DoAutomaticScroll = False
             ' scroll to the pushed in button
-            afs.ScrollToCurrentButton(CurBtnIndex)
+            Cur_Bar.ScrollToCurrentButton(CurBtnIndex)
         End If
 
     End Sub
@@ -859,7 +859,7 @@ Partial Public Class frmMain
         'reset the buttons in the outlook bar 
         Dim di As DirectoryInfo
         Dim NewFiles() As FileInfo
-        Dim TesFile As FileInfo
+        Dim NoteFile As FileInfo
         Dim DirectoryNm As String
         di = My.Computer.FileSystem.GetDirectoryInfo(Application.StartupPath & "\Templates\Your Notes")
         ' The bar title comes from the folder's own name, "Your Notes", which is the text the
@@ -876,15 +876,15 @@ Partial Public Class frmMain
         bk_ForeColorOfTitleBar = New_Bar.ForeColor
 
         For iLoop = 0 To NewFiles.Length - 1
-            TesFile = CType(NewFiles.GetValue(iLoop), FileInfo)
+            NoteFile = CType(NewFiles.GetValue(iLoop), FileInfo)
             ' LCase makes the test case-insensitive, so ".ICO" files are skipped too, and every
             ' other file becomes a button.
-            If LCase(TesFile.Extension) <> ".ico" Then
+            If LCase(NoteFile.Extension) <> ".ico" Then
                 ' The file's associated shell icon is turned into the button bitmap.
-                bmp = Icon.ExtractAssociatedIcon(TesFile.FullName).ToBitmap
+                bmp = Icon.ExtractAssociatedIcon(NoteFile.FullName).ToBitmap
                 ' Each button is given the file's full path plus a caption without the extension;
                 ' for example, "Intro.rtf" is shown as "Intro".
-                New_Bar.AddButton(TesFile.FullName, Path.GetFileNameWithoutExtension(TesFile.Name), bmp)
+                New_Bar.AddButton(NoteFile.FullName, Path.GetFileNameWithoutExtension(NoteFile.Name), bmp)
             End If
         Next
 
