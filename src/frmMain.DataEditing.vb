@@ -55,7 +55,7 @@ Partial Public Class frmMain
         WorkbookView1.GetLock()
         Try
             Dim val As Double
-            Dim theRowOfCell, theColOfCell, theYear As Integer
+            Dim historyColumn, historyRow As Integer
             Dim NewCellValue As String
 
             Select Case theRow
@@ -84,15 +84,14 @@ Partial Public Class frmMain
                             ' The year index in HistoricalData cell (3,4) picks the row and the
                             ' scorecard row plus 2 picks the column; with an index of 7 and theRow
                             ' 5, column 1 writes to Cells(6, 7) and column 2 to Cells(7, 7).
-                            theYear = CInt(workbook.Worksheets("HistoricalData").Cells(3, 4).Value) 'This Year
-                            theColOfCell = theYear
+                            historyRow = CInt(workbook.Worksheets("HistoricalData").Cells(3, 4).Value) 'This Year
                             ' Scorecard row 3 + n maps to history column 5 + n, the same column
                             ' ShapeAction reads back for that row.
-                            theRowOfCell = theRow + 2
+                            historyColumn = theRow + 2
                             'As the values that are entered will always 
                             'go to the Historical Data, let the other worksheets
                             'be updated when required.
-                            workbook.Worksheets("HistoricalData").Cells(theColOfCell - 1, theRowOfCell).Value = val
+                            workbook.Worksheets("HistoricalData").Cells(historyRow - 1, historyColumn).Value = val
                             ' Charts and gauges are recalculated before they are copied, so the
                             ' pasted pictures show the new value.
                             UpdateCharts()
@@ -104,13 +103,12 @@ Partial Public Class frmMain
                         ' Same mapping as column 1 but one history row further down, so the two
                         ' scorecard columns sit in adjacent rows of one history column.
                         Case 2
-                            theYear = CInt(workbook.Worksheets("HistoricalData").Cells(3, 4).Value)
-                            theColOfCell = theYear
-                            theRowOfCell = theRow + 2
+                            historyRow = CInt(workbook.Worksheets("HistoricalData").Cells(3, 4).Value)
+                            historyColumn = theRow + 2
                             'As the values that are entered will always 
                             'go to the Historical Data, let the other worksheets
                             'be updated when required.
-                            workbook.Worksheets("HistoricalData").Cells(theColOfCell, theRowOfCell).Value = val
+                            workbook.Worksheets("HistoricalData").Cells(historyRow, historyColumn).Value = val
                             UpdateCharts()
                             UpdateGauges()
                             CopyAndPasteCharts()
@@ -138,7 +136,7 @@ Partial Public Class frmMain
     Private Sub UpdateText(Optional ByVal IsFromPaste As Boolean = False)
         WorkbookView1.GetLock()
         Try
-            Dim theRowOfCell, theColofCell, TextColumn As Integer
+            Dim textColumn, textRow As Integer
             Dim NewCellValue As String
 
             If IsFromPaste Then
@@ -157,12 +155,11 @@ Partial Public Class frmMain
                             ' The index in cell (5,1) sets the target row as index + 14; with an
                             ' index of 2 and theRow 5, the comment lands at TextComments Cells(16,
                             ' 8).
-                            TextColumn = CInt(workbook.Worksheets("TextComments").Cells(5, 1).Value)
-                            theColofCell = TextColumn + 15
-                            theRowOfCell = theRow + 3
+                            textRow = CInt(workbook.Worksheets("TextComments").Cells(5, 1).Value) + 15
+                            textColumn = theRow + 3
                             'As Comments only come from one source,
                             'update the data in the comments module
-                            workbook.Worksheets("TextComments").Cells(theColofCell - 1, theRowOfCell).Value = NewCellValue
+                            workbook.Worksheets("TextComments").Cells(textRow - 1, textColumn).Value = NewCellValue
                             IsScoreCardModified = True
                     End Select
 
@@ -172,21 +169,19 @@ Partial Public Class frmMain
                     Select Case theCol
 
                         Case 4
-                            TextColumn = CInt(workbook.Worksheets("TextPlan").Cells(5, 1).Value)
-                            theColofCell = TextColumn + 15
-                            theRowOfCell = theRow - 18
+                            textRow = CInt(workbook.Worksheets("TextPlan").Cells(5, 1).Value) + 15
+                            textColumn = theRow - 18
                             'As Plans only comes from one source,
                             'update the data in the plan module
-                            workbook.Worksheets("TextPlan").Cells(theColofCell - 1, theRowOfCell).Value = NewCellValue
+                            workbook.Worksheets("TextPlan").Cells(textRow - 1, textColumn).Value = NewCellValue
                             IsScoreCardModified = True
 
                         Case 5
-                            TextColumn = CInt(workbook.Worksheets("TextPlan").Cells(5, 1).Value)
-                            theColofCell = TextColumn + 15
-                            theRowOfCell = theRow - 16
+                            textRow = CInt(workbook.Worksheets("TextPlan").Cells(5, 1).Value) + 15
+                            textColumn = theRow - 16
                             'As Plans only comes from one source,
                             'update the data in the plan module
-                            workbook.Worksheets("TextPlan").Cells(theColofCell - 1, theRowOfCell).Value = NewCellValue
+                            workbook.Worksheets("TextPlan").Cells(textRow - 1, textColumn).Value = NewCellValue
                             IsScoreCardModified = True
                     End Select
 
@@ -196,21 +191,19 @@ Partial Public Class frmMain
                     Select Case theCol
 
                         Case 4
-                            TextColumn = CInt(workbook.Worksheets("TextPlan").Cells(5, 1).Value)
-                            theColofCell = TextColumn + 15
-                            theRowOfCell = theRow - 19
+                            textRow = CInt(workbook.Worksheets("TextPlan").Cells(5, 1).Value) + 15
+                            textColumn = theRow - 19
                             'As Plans only comes from one source,
                             'update the data in the plan module
-                            workbook.Worksheets("TextPlan").Cells(theColofCell - 1, theRowOfCell).Value = NewCellValue
+                            workbook.Worksheets("TextPlan").Cells(textRow - 1, textColumn).Value = NewCellValue
                             IsScoreCardModified = True
 
                         Case 5
-                            TextColumn = CInt(workbook.Worksheets("TextPlan").Cells(5, 1).Value)
-                            theColofCell = TextColumn + 15
-                            theRowOfCell = theRow - 12
+                            textRow = CInt(workbook.Worksheets("TextPlan").Cells(5, 1).Value) + 15
+                            textColumn = theRow - 12
                             'As Plans only comes from one source,
                             'update the data in the plan module
-                            workbook.Worksheets("TextPlan").Cells(theColofCell - 1, theRowOfCell).Value = NewCellValue
+                            workbook.Worksheets("TextPlan").Cells(textRow - 1, textColumn).Value = NewCellValue
                             IsScoreCardModified = True
 
                     End Select
@@ -221,21 +214,19 @@ Partial Public Class frmMain
                     Select Case theCol
 
                         Case 4
-                            TextColumn = CInt(workbook.Worksheets("TextPlan").Cells(5, 1).Value)
-                            theColofCell = TextColumn + 15
-                            theRowOfCell = theRow - 14
+                            textRow = CInt(workbook.Worksheets("TextPlan").Cells(5, 1).Value) + 15
+                            textColumn = theRow - 14
                             'As Plans only comes from one source,
                             'update the data in the plan module
-                            workbook.Worksheets("TextPlan").Cells(theColofCell - 1, theRowOfCell).Value = NewCellValue
+                            workbook.Worksheets("TextPlan").Cells(textRow - 1, textColumn).Value = NewCellValue
                             IsScoreCardModified = True
 
                         Case 5
-                            TextColumn = CInt(workbook.Worksheets("TextPlan").Cells(5, 1).Value)
-                            theColofCell = TextColumn + 15
-                            theRowOfCell = theRow - 7
+                            textRow = CInt(workbook.Worksheets("TextPlan").Cells(5, 1).Value) + 15
+                            textColumn = theRow - 7
                             'As Plans only comes from one source,
                             'update the data in the plan module
-                            workbook.Worksheets("TextPlan").Cells(theColofCell - 1, theRowOfCell).Value = NewCellValue
+                            workbook.Worksheets("TextPlan").Cells(textRow - 1, textColumn).Value = NewCellValue
                             IsScoreCardModified = True
 
                     End Select
@@ -264,10 +255,10 @@ Partial Public Class frmMain
     Private Sub ShapeAction(ByVal ShapeID As Integer)
         WorkbookView1.GetLock()
         Try
-            Dim FYStartDayMonth, FYEndDayMonth As String
-            Dim curDate, FYStartDate, FYEndDate, FYDayBeforeStartDate As Date
+            Dim FYStartMonth, FYStartYear As String
+            Dim curDate, FYStartDate, FirstHistoryDate, FYDayBeforeStartDate As Date
             Dim ctr As Integer
-            Dim x, y As String
+            Dim historyText, storedText As String
             Dim val As Double
 
             'Get the value of current date entered in Historical data module
@@ -275,23 +266,23 @@ Partial Public Class frmMain
             'Get the value of financial year start day and month and convert them
             'to a date value
             With WorkbookView1.ActiveWorkbook.Worksheets("Setup")
-                ' The two Setup cells are joined as "start-end", passed through AlterDateString
+                ' The two Setup cells are joined as "month-year", passed through AlterDateString
                 ' and parsed with CDate to give the financial year start date.
-                FYEndDayMonth = .Cells(41, 6).Value.ToString
-                FYStartDayMonth = .Cells(38, 7).Value.ToString
+                FYStartYear = .Cells(41, 6).Value.ToString
+                FYStartMonth = .Cells(38, 7).Value.ToString
             End With
-            FYStartDate = CDate(AlterDateString(FYStartDayMonth & "-" & FYEndDayMonth))
+            FYStartDate = CDate(AlterDateString(FYStartMonth & "-" & FYStartYear))
             ' The month before the start month, one year later: a start in July 2023 gives June
             ' 2024, and a start in January 2023 gives December 2023.
             FYDayBeforeStartDate = FYStartDate.AddMonths(11)
-            ' Despite its name, this value from HistoricalData cell (11,3) is used as the earliest
-            ' date the scorecard may show.
-            FYEndDate = CDate(AlterDateString(Trim(workbook.Worksheets("HistoricalData").Cells(11, 3).Text)))
+            ' The first date of the history, in HistoricalData cell (11,3), is the earliest date
+            ' the scorecard may show.
+            FirstHistoryDate = CDate(AlterDateString(Trim(workbook.Worksheets("HistoricalData").Cells(11, 3).Text)))
 
             'Tests to see if the date entered is before the first date of the HD table
             'If it is, restore the dropdowns in scorecard and issue
             'a warning message
-            If curDate < FYEndDate Then
+            If curDate < FirstHistoryDate Then
                 ' A rejected date puts the saved dropdown values back into cells (2,24) and
                 ' (5,24), and the charts are not refreshed.
                 MessageBox.Show("Can't set the date to before the first entered date of data history", MyAppInfo.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
@@ -323,14 +314,14 @@ Partial Public Class frmMain
                                 WorkSheet.Cells(4 + ctr - 1, 1, 4 + ctr - 1, 2).ClearContents()
                             End If
                         Else
-                            x = CStr(workbook.Worksheets("HistoricalData").Cells(5, 6 + ctr - 1).Value)
+                            historyText = CStr(workbook.Worksheets("HistoricalData").Cells(5, 6 + ctr - 1).Value)
                             ' Same parsing as UpdateData: empty or non-numeric history values show
                             ' as 0.
-                            If String.IsNullOrEmpty(x) Then
+                            If String.IsNullOrEmpty(historyText) Then
                                 val = 0
                             Else
-                                If IsNumeric(x) Then
-                                    val = CDbl(x)
+                                If IsNumeric(historyText) Then
+                                    val = CDbl(historyText)
                                 Else
                                     val = 0
                                 End If
@@ -345,12 +336,12 @@ Partial Public Class frmMain
                     For ctr = 0 To 19
                         If ((workbook.Worksheets("ScorecardCurrent").Cells(4 + ctr - 1, 0).Value).ToString = "") Then
                         Else
-                            x = CStr(workbook.Worksheets("HistoricalData").Cells(6, 6 + ctr - 1).Value)
-                            If String.IsNullOrEmpty(x) Then
+                            historyText = CStr(workbook.Worksheets("HistoricalData").Cells(6, 6 + ctr - 1).Value)
+                            If String.IsNullOrEmpty(historyText) Then
                                 val = 0
                             Else
-                                If IsNumeric(x) Then
-                                    val = CDbl(x)
+                                If IsNumeric(historyText) Then
+                                    val = CDbl(historyText)
                                 Else
                                     val = 0
                                 End If
@@ -368,13 +359,13 @@ Partial Public Class frmMain
                                 WorkSheet.Cells(4 + ctr - 1, 4, 4 + ctr - 1, 4).ClearContents()
                             End If
                         Else
-                            y = CStr(workbook.Worksheets("TextComments").Cells(8, 7 + ctr - 1).Value)
+                            storedText = CStr(workbook.Worksheets("TextComments").Cells(8, 7 + ctr - 1).Value)
 
                             ' A stored "0" is shown as an empty comment.
-                            If y = "0" Then
+                            If storedText = "0" Then
                                 workbook.Worksheets("ScorecardCurrent").Cells(4 + ctr - 1, 4).Value = ""
                             Else
-                                workbook.Worksheets("ScorecardCurrent").Cells(4 + ctr - 1, 4).Value = y
+                                workbook.Worksheets("ScorecardCurrent").Cells(4 + ctr - 1, 4).Value = storedText
                             End If
                         End If
                     Next
@@ -383,64 +374,64 @@ Partial Public Class frmMain
                     For ctr = 0 To 1
                         ' Plan loops read TextPlan row 8 with the same column offsets UpdateText
                         ' writes; ctr 1 here copies column 7 into scorecard cell (25,4).
-                        y = CStr(workbook.Worksheets("TextPlan").Cells(8, 7 + ctr - 1).Value)
+                        storedText = CStr(workbook.Worksheets("TextPlan").Cells(8, 7 + ctr - 1).Value)
 
-                        If y = "0" Then
+                        If storedText = "0" Then
                             workbook.Worksheets("ScorecardCurrent").Cells(25 + ctr - 1, 4).Value = ""
                         Else
-                            workbook.Worksheets("ScorecardCurrent").Cells(25 + ctr - 1, 4).Value = y
+                            workbook.Worksheets("ScorecardCurrent").Cells(25 + ctr - 1, 4).Value = storedText
                         End If
                     Next
 
                     For ctr = 0 To 1
-                        y = CStr(workbook.Worksheets("TextPlan").Cells(8, 9 + ctr - 1).Value)
+                        storedText = CStr(workbook.Worksheets("TextPlan").Cells(8, 9 + ctr - 1).Value)
 
-                        If y = "0" Then
+                        If storedText = "0" Then
                             workbook.Worksheets("ScorecardCurrent").Cells(25 + ctr - 1, 5).Value = ""
                         Else
-                            workbook.Worksheets("ScorecardCurrent").Cells(25 + ctr - 1, 5).Value = y
+                            workbook.Worksheets("ScorecardCurrent").Cells(25 + ctr - 1, 5).Value = storedText
                         End If
                     Next
 
                     ' Seven rows, 29 to 35, are filled for each column of this block.
                     For ctr = 0 To 6
-                        y = CStr(workbook.Worksheets("TextPlan").Cells(8, 11 + ctr - 1).Value)
+                        storedText = CStr(workbook.Worksheets("TextPlan").Cells(8, 11 + ctr - 1).Value)
 
-                        If y = "0" Then
+                        If storedText = "0" Then
                             workbook.Worksheets("ScorecardCurrent").Cells(30 + ctr - 1, 4).Value = ""
                         Else
-                            workbook.Worksheets("ScorecardCurrent").Cells(30 + ctr - 1, 4).Value = y
+                            workbook.Worksheets("ScorecardCurrent").Cells(30 + ctr - 1, 4).Value = storedText
                         End If
                     Next
 
                     For ctr = 0 To 6
-                        y = CStr(workbook.Worksheets("TextPlan").Cells(8, 18 + ctr - 1).Value)
+                        storedText = CStr(workbook.Worksheets("TextPlan").Cells(8, 18 + ctr - 1).Value)
 
-                        If y = "0" Then
+                        If storedText = "0" Then
                             workbook.Worksheets("ScorecardCurrent").Cells(30 + ctr - 1, 5).Value = ""
                         Else
-                            workbook.Worksheets("ScorecardCurrent").Cells(30 + ctr - 1, 5).Value = y
+                            workbook.Worksheets("ScorecardCurrent").Cells(30 + ctr - 1, 5).Value = storedText
                         End If
                     Next
 
                     ' The last block fills scorecard rows 38 to 44 from TextPlan columns 24 to 37.
                     For ctr = 0 To 6
-                        y = CStr(workbook.Worksheets("TextPlan").Cells(8, 25 + ctr - 1).Value)
+                        storedText = CStr(workbook.Worksheets("TextPlan").Cells(8, 25 + ctr - 1).Value)
 
-                        If y = "0" Then
+                        If storedText = "0" Then
                             workbook.Worksheets("ScorecardCurrent").Cells(39 + ctr - 1, 4).Value = ""
                         Else
-                            workbook.Worksheets("ScorecardCurrent").Cells(39 + ctr - 1, 4).Value = y
+                            workbook.Worksheets("ScorecardCurrent").Cells(39 + ctr - 1, 4).Value = storedText
                         End If
                     Next
 
                     For ctr = 0 To 6
-                        y = CStr(workbook.Worksheets("TextPlan").Cells(8, 32 + ctr - 1).Value)
+                        storedText = CStr(workbook.Worksheets("TextPlan").Cells(8, 32 + ctr - 1).Value)
 
-                        If y = "0" Then
+                        If storedText = "0" Then
                             workbook.Worksheets("ScorecardCurrent").Cells(39 + ctr - 1, 5).Value = ""
                         Else
-                            workbook.Worksheets("ScorecardCurrent").Cells(39 + ctr - 1, 5).Value = y
+                            workbook.Worksheets("ScorecardCurrent").Cells(39 + ctr - 1, 5).Value = storedText
                         End If
                     Next
                 End If
@@ -504,7 +495,7 @@ Partial Public Class frmMain
     Private Sub ResetCellFormat(ByVal FormatType As String)
         WorkbookView1.GetLock()
         Try
-            Dim rCount, lastRowCount, firstRowCount, firstColumnCount, lastColumnCount As Integer
+            Dim rCount, lastRow, firstRow, firstColumn, lastColumn As Integer
             Dim Rng As SpreadsheetGear.IRange
             Dim Datatype As String
             Dim NumberType As String
@@ -527,12 +518,12 @@ Partial Public Class frmMain
                 WorkSheet.Unprotect("<sheet-password>")
             End If
             Rng = WorkbookView1.RangeSelection
-            firstRowCount = Rng.Row
-            firstColumnCount = Rng.Column
+            firstRow = Rng.Row
+            firstColumn = Rng.Column
             ' Last row and column are derived from the selection size; rows 5 to 9 give a RowCount
             ' of 5 and a last row of 9.
-            lastRowCount = firstRowCount + Rng.RowCount - 1
-            lastColumnCount = firstColumnCount + Rng.ColumnCount - 1
+            lastRow = firstRow + Rng.RowCount - 1
+            lastColumn = firstColumn + Rng.ColumnCount - 1
 
             Select Case FormatType
                 Case "currency"
@@ -551,22 +542,22 @@ Partial Public Class frmMain
 
             ' The selection must include column 3; selections wholly left or right of it change
             ' nothing.
-            If firstColumnCount <= 3 And lastColumnCount >= 3 Then
+            If firstColumn <= 3 And lastColumn >= 3 Then
                 ' A selection starting in rows 2 to 21 is clipped at row 21, so rows 5 to 30
                 ' format rows 5 to 21.
-                If firstRowCount < 22 And firstRowCount > 1 Then
-                    If lastRowCount > 21 Then
-                        lastRowCount = 21
+                If firstRow < 22 And firstRow > 1 Then
+                    If lastRow > 21 Then
+                        lastRow = 21
                     End If
-                    For rCount = firstRowCount To lastRowCount
+                    For rCount = firstRow To lastRow
                         WorkSheet.Cells(rCount, 5).Value = Datatype
                         WorkSheet.Cells(rCount, 6).Value = NumberType
                         WorkSheet.Cells(rCount, 3).NumberFormat = Formatstring
                     Next
                     IsScoreCardModified = True
-                ElseIf lastRowCount < 22 And lastRowCount > 1 Then
-                    firstRowCount = 2
-                    For rCount = firstRowCount To lastRowCount
+                ElseIf lastRow < 22 And lastRow > 1 Then
+                    firstRow = 2
+                    For rCount = firstRow To lastRow
                         WorkSheet.Cells(rCount, 5).Value = Datatype
                         WorkSheet.Cells(rCount, 6).Value = NumberType
                         WorkSheet.Cells(rCount, 3).NumberFormat = Formatstring
