@@ -33,19 +33,19 @@ Partial Public Class frmMain
     ''' would.
     ''' </summary>
     Private Sub WorkbookView2_Scroll()
-        Dim ActiveControl As Control
+        Dim ChartControl As Control
         Dim row As Integer = WorkSheet2.WindowInfo.ActivePane.ScrollRow
         Dim col As Integer = WorkSheet2.WindowInfo.ActivePane.ScrollColumn
         If ArrRepChart Is Nothing Then Exit Sub
 
         For i As Integer = 0 To ArrRepChart.Count - 1
-            ActiveControl = ArrRepChart.Item(i)
+            ChartControl = ArrRepChart.Item(i)
             If row = 0 Then
-                ActiveControl.Location = New Point(CInt(ArrRepChartOrigin_X.Item(i)) - 70 * col, CInt(ArrRepChartOrigin_Y.Item(i)))
+                ChartControl.Location = New Point(CInt(ArrRepChartOrigin_X.Item(i)) - 70 * col, CInt(ArrRepChartOrigin_Y.Item(i)))
             ElseIf row = 1 Then
-                ActiveControl.Location = New Point(CInt(ArrRepChartOrigin_X.Item(i)) - 70 * col, CInt(ArrRepChartOrigin_Y.Item(i)) - 40)
+                ChartControl.Location = New Point(CInt(ArrRepChartOrigin_X.Item(i)) - 70 * col, CInt(ArrRepChartOrigin_Y.Item(i)) - 40)
             Else
-                ActiveControl.Location = New Point(CInt(ArrRepChartOrigin_X.Item(i)) - 70 * col, CInt(ArrRepChartOrigin_Y.Item(i)) - (40 + 17 * (row - 1)))
+                ChartControl.Location = New Point(CInt(ArrRepChartOrigin_X.Item(i)) - 70 * col, CInt(ArrRepChartOrigin_Y.Item(i)) - (40 + 17 * (row - 1)))
             End If
         Next
     End Sub
@@ -58,20 +58,20 @@ Partial Public Class frmMain
     ''' whatever column is scrolled to.
     ''' </summary>
     Private Sub WorkbookView4_Scroll()
-        Dim ActiveControl As Control
+        Dim ChartControl As Control
         Dim row As Integer = WorkbookView4.ActiveWorksheet.WindowInfo.ActivePane.ScrollRow
         Dim col As Integer = WorkbookView4.ActiveWorksheet.WindowInfo.ActivePane.ScrollColumn
 
         If ArrKPIChart Is Nothing Then Exit Sub
 
         For i As Integer = 0 To ArrKPIChart.Count - 1
-            ActiveControl = ArrKPIChart.Item(i)
+            ChartControl = ArrKPIChart.Item(i)
             If row = 0 Then
-                ActiveControl.Location = New Point(CInt(ArrKPIChartOrigin_X.Item(i)), CInt(ArrKPIChartOrigin_Y.Item(i)))
+                ChartControl.Location = New Point(CInt(ArrKPIChartOrigin_X.Item(i)), CInt(ArrKPIChartOrigin_Y.Item(i)))
             ElseIf row = 1 Then
-                ActiveControl.Location = New Point(CInt(ArrKPIChartOrigin_X.Item(i)), CInt(ArrKPIChartOrigin_Y.Item(i)) - 40)
+                ChartControl.Location = New Point(CInt(ArrKPIChartOrigin_X.Item(i)), CInt(ArrKPIChartOrigin_Y.Item(i)) - 40)
             Else
-                ActiveControl.Location = New Point(CInt(ArrKPIChartOrigin_X.Item(i)), CInt(ArrKPIChartOrigin_Y.Item(i)) - (40 + 17 * (row - 1)))
+                ChartControl.Location = New Point(CInt(ArrKPIChartOrigin_X.Item(i)), CInt(ArrKPIChartOrigin_Y.Item(i)) - (40 + 17 * (row - 1)))
             End If
         Next
     End Sub
@@ -175,9 +175,9 @@ Partial Public Class frmMain
             ' same password once the report is finished.
             WorkSheet2.Unprotect("<sheet-password>")
             Dim CaptionText As String
-            Dim referencemonth As Integer
+            Dim lastYearRow As Integer
             Dim value As Double
-            Dim csatreportactual As Object
+            Dim LastColumnLetters As Object
 
             WorkSheet2.Cells("A1").Rows.Hidden = False
             WorkSheet2.Cells(0, 0).Value = "Report"
@@ -294,12 +294,12 @@ Partial Public Class frmMain
                                 ' to row 19 (Index 2). Rows before 11, the first period's actual
                                 ' row, have no history and give 0; Index 5, for example, gives
                                 ' -17.
-                                referencemonth = 12 + 4 * Index - 1 - 48
+                                lastYearRow = 12 + 4 * Index - 1 - 48
 
-                                If referencemonth < 11 Then
+                                If lastYearRow < 11 Then
                                     value = 0
                                 Else
-                                    value = workbook.Worksheets("HistoricalData").Cells(referencemonth, 5 + KPIID - 1).Value
+                                    value = workbook.Worksheets("HistoricalData").Cells(lastYearRow, 5 + KPIID - 1).Value
                                 End If
                                 WorkSheet2.Cells((rowpos + 2 - 1), col - 1).Value = value
                                 WorkSheet2.Cells((rowpos + 2 - 1), 0).Value = "  Last Year"
@@ -334,21 +334,21 @@ Partial Public Class frmMain
                         ' Zero-based index i = col - 2 maps to Chr(65 + i): 12 periods give col 15
                         ' and "N" (columns C to N). Indexes of 26 and above get an "A" prefix,
                         ' e.g. col 28 gives "AA".
-                        csatreportactual = "A" & Chr(64 + col - 1 - 26)
+                        LastColumnLetters = "A" & Chr(64 + col - 1 - 26)
                     Else
-                        csatreportactual = Chr(64 + col - 1)
+                        LastColumnLetters = Chr(64 + col - 1)
                     End If
 
                     ' Formats ending in "%)" are averaged and all others are summed, and the
                     ' header cell is labelled to match. The formula uses the one-based actual row
                     ' rowpos + 1, so the first block gets "=sum(c5:N5)" for 12 periods.
                     If VB.Right(formatstring, 2) = "%)" Then
-                        WorkSheet2.Cells(rowpos + 1 - 1, col - 1).Formula = "=average(c" & rowpos + 1 & ":" & csatreportactual & rowpos + 1 & ")"
+                        WorkSheet2.Cells(rowpos + 1 - 1, col - 1).Formula = "=average(c" & rowpos + 1 & ":" & LastColumnLetters & rowpos + 1 & ")"
 
                         WorkSheet2.Cells(rowpos - 1, col - 1).Value = "Average"
                         WorkSheet2.Cells(rowpos - 1, col - 1).HorizontalAlignment = HAlign.Center
                     Else
-                        WorkSheet2.Cells(rowpos + 1 - 1, col - 1).Formula = "=sum(c" & rowpos + 1 & ":" & csatreportactual & rowpos + 1 & ")"
+                        WorkSheet2.Cells(rowpos + 1 - 1, col - 1).Formula = "=sum(c" & rowpos + 1 & ":" & LastColumnLetters & rowpos + 1 & ")"
 
                         WorkSheet2.Cells(rowpos - 1, col - 1).Value = "Total"
                         WorkSheet2.Cells(rowpos - 1, col - 1).HorizontalAlignment = HAlign.Center
@@ -365,9 +365,9 @@ Partial Public Class frmMain
                     ' variance of the totals is computed too.
                     If reporttype = 0 Or reporttype = 3 Then
                         If VB.Right(formatstring, 2) = "%)" Then
-                            WorkSheet2.Cells(rowpos + 2 - 1, col - 1).Formula = "=average(c" & rowpos + 2 & ":" & csatreportactual & rowpos + 2 & ")"
+                            WorkSheet2.Cells(rowpos + 2 - 1, col - 1).Formula = "=average(c" & rowpos + 2 & ":" & LastColumnLetters & rowpos + 2 & ")"
                         Else
-                            WorkSheet2.Cells(rowpos + 2 - 1, col - 1).Formula = "=sum(c" & rowpos + 2 & ":" & csatreportactual & rowpos + 2 & ")"
+                            WorkSheet2.Cells(rowpos + 2 - 1, col - 1).Formula = "=sum(c" & rowpos + 2 & ":" & LastColumnLetters & rowpos + 2 & ")"
                         End If
 
                         WorkSheet2.Cells(rowpos + 2 - 1, col - 1).Select()
@@ -388,9 +388,9 @@ Partial Public Class frmMain
             WorkSheet2.Cells(1, 0).Value = col
 
             If col - 1 > 26 Then
-                csatreportactual = "A" & Chr(64 + col + 1 - 26)
+                LastColumnLetters = "A" & Chr(64 + col + 1 - 26)
             Else
-                csatreportactual = Chr(64 + col + 1)
+                LastColumnLetters = Chr(64 + col + 1)
             End If
 
             ' remove report control
