@@ -30,19 +30,19 @@ Partial Class frmMain
             Dim xLoc1 As Double
             Dim XLoc2 As Integer
             Dim YLoc2 As Integer
-            Dim xLoc3 As Double
+            Dim yLoc1 As Double
             Dim xPos As Double
             Dim yPos As Double
-            Dim ileft As Integer
+            Dim bandsPerPage As Integer
 
             ' Sets how many bands of pictures go between page breaks, from the report's last
             ' column: 31 or more gives 5, 26 to 30 gives 4, fewer gives 3.
             If EndColOfReport >= 31 Then
-                ileft = 5
+                bandsPerPage = 5
             ElseIf EndColOfReport >= 26 And EndColOfReport < 31 Then
-                ileft = 4
+                bandsPerPage = 4
             Else
-                ileft = 3
+                bandsPerPage = 3
             End If
 
             ' A checked first item counts as every KPI below it, so the item itself is not
@@ -55,23 +55,23 @@ Partial Class frmMain
 
             ' Count of period columns minus one; with start index 2 and end index 5 the inner loop
             ' runs j = 0 to 3 over four columns.
-            Dim FromLoop As Integer = Me.EndPeriodComboBox.SelectedIndex - Me.StartPeriodComboBox.SelectedIndex
+            Dim LastPeriodIndex As Integer = Me.EndPeriodComboBox.SelectedIndex - Me.StartPeriodComboBox.SelectedIndex
 
             xLoc1 = 1                   'horizontal start: column 1
             ' First row below the report blocks: each KPI takes 5 rows from row 3, then 6 more;
             ' for 4 KPIs, 3 + 15 + 6 = 24.
-            xLoc3 = 3 + (RowCount - 1) * 5 + 6
+            yLoc1 = 3 + (RowCount - 1) * 5 + 6
 
-            WorkSheet2.Cells(xLoc3, xLoc1).EntireRow.PageBreak = SpreadsheetGear.PageBreak.Manual
-            WorkSheet2.Cells(xLoc3, 1).Font.Color = System.Drawing.Color.White
+            WorkSheet2.Cells(yLoc1, xLoc1).EntireRow.PageBreak = SpreadsheetGear.PageBreak.Manual
+            WorkSheet2.Cells(yLoc1, 1).Font.Color = System.Drawing.Color.White
             ' The marker text is white so it does not show on the sheet.
-            WorkSheet2.Cells(xLoc3, 1).Value = "PB"
+            WorkSheet2.Cells(yLoc1, 1).Value = "PB"
 
             ' The marker row gets a double line along its top edge.
-            WorkSheet2.Cells(xLoc3, xLoc1).EntireRow.Borders(SpreadsheetGear.BordersIndex.EdgeTop).LineStyle = SpreadsheetGear.LineStyle.Double
+            WorkSheet2.Cells(yLoc1, xLoc1).EntireRow.Borders(SpreadsheetGear.BordersIndex.EdgeTop).LineStyle = SpreadsheetGear.LineStyle.Double
 
-            ' m counts bands started since the last page break and starts at 0.
-            Dim m As Integer
+            ' bandCount counts bands started since the last page break and starts at 0.
+            Dim bandCount As Integer
             Dim NumberFormat As String
             Dim _multi As Integer
             Dim PicLeft As Integer
@@ -120,7 +120,7 @@ Partial Class frmMain
                 RepChart.Titles("Title1").Text = Trim(WorkSheet2.Cells(YLoc2, 0).Text)
 
 
-                For j As Integer = 0 To FromLoop
+                For j As Integer = 0 To LastPeriodIndex
 
                     XLoc2 = j + 2
                     ' The axis format follows the number format of the first-series row, so the
@@ -161,11 +161,11 @@ Partial Class frmMain
                 RepChart.SaveAsImage(memoryStream, ChartImageFormat.Bmp)
                 RepChart.SaveAsImage(Application.StartupPath & "\TempPictures\KPI_" & k & ".bmp", ChartImageFormat.Bmp)
 
-                ' After ileft bands, a page break is set at the row where the next band starts and
-                ' the count restarts.
-                If xLoc1 = 1 And m = ileft Then
-                    m = 0
-                    WorkSheet2.Cells(xLoc3, xLoc1).EntireRow.PageBreak = SpreadsheetGear.PageBreak.Manual
+                ' After bandsPerPage bands, a page break is set at the row where the next band
+                ' starts and the count restarts.
+                If xLoc1 = 1 And bandCount = bandsPerPage Then
+                    bandCount = 0
+                    WorkSheet2.Cells(yLoc1, xLoc1).EntireRow.PageBreak = SpreadsheetGear.PageBreak.Manual
                 End If
                 Me.WorkbookView2.Controls.Add(RepChart)
                 ArrRepChart.Add(RepChart)
@@ -177,9 +177,9 @@ Partial Class frmMain
                 ArrRepChartOrigin_Y.Add(PicTop + 250 * Math.Floor(k / 3))
                 'insert image into spreadsheet
                 xPos = WindowInfo2.ColumnToPoints(xLoc1)
-                ' Pictures are placed at xLoc1 columns and xLoc3 rows on the sheet, independent of
+                ' Pictures are placed at xLoc1 columns and yLoc1 rows on the sheet, independent of
                 ' the on-screen layout.
-                yPos = WindowInfo2.RowToPoints(xLoc3)
+                yPos = WindowInfo2.RowToPoints(yLoc1)
 
                 Dim miPict1 As IShape = WorkSheet2.Shapes.AddPicture(memoryStream.GetBuffer, xPos, yPos, RepChart.Width, RepChart.Height)
                 miPict1.Select(True)
@@ -193,12 +193,12 @@ Partial Class frmMain
                 ' Column position cycles 1, 7.5, 14; after the third picture the band moves down
                 ' 19 rows and returns to column 1, so each band holds three pictures.
                 If xLoc1 = 1 Then
-                    m = m + 1
+                    bandCount = bandCount + 1
                     xLoc1 = xLoc1 + 6.5
                 ElseIf xLoc1 = 7.5 Then
                     xLoc1 = xLoc1 + 6.5
                 Else
-                    xLoc3 = xLoc3 + 19
+                    yLoc1 = yLoc1 + 19
                     xLoc1 = 1
                 End If
 
@@ -207,10 +207,10 @@ Partial Class frmMain
             ' A partly filled last band has not advanced the row yet, so it moves 20 rows to keep
             ' the marker below the pictures.
             If Not (xLoc1 = 1) Then
-                xLoc3 = xLoc3 + 20
+                yLoc1 = yLoc1 + 20
             End If
 
-            EndRowOfReport = xLoc3
+            EndRowOfReport = yLoc1
             WorkSheet2.Cells(EndRowOfReport, 1).Font.Color = System.Drawing.Color.White
             ' White "End" text marks where the chart area ends.
             WorkSheet2.Cells(EndRowOfReport, 1).Value = "End"
@@ -509,7 +509,7 @@ Partial Class frmMain
             Dim slideTitle As String
             Dim slideBody As String
             Dim notes As String
-            Dim cnt As Long
+            Dim varianceOption As Long
             Dim CustomLayout As PowerPoint.CustomLayout
 
             Dim pptApp As New PowerPoint.Application
@@ -532,7 +532,7 @@ Partial Class frmMain
             For i As Integer = 0 To RowCount - 1
                 ' A zero in this Setup cell labels the extra figure "% of Target"; any other value
                 ' labels it "Variance".
-                cnt = CType(Me.workbook.Worksheets("Setup").Cells(46, 7).Value, Long)
+                varianceOption = CType(Me.workbook.Worksheets("Setup").Cells(46, 7).Value, Long)
                 ' Cell (1, 0) holds a column number; the totals are read from the column before
                 ' it.
                 ColToPick = CType(WorkSheet2.Cells(1, 0).Value, Integer)
@@ -543,7 +543,7 @@ Partial Class frmMain
                 slideBody = "Total achieved : " & notes
                 If TypeComboBox.SelectedIndex = 0 Then
                     notes = WorkSheet2.Cells(5 + i * 5 - 1 + 2, ColToPick - 1).Text
-                    If cnt = 0 Then
+                    If varianceOption = 0 Then
                         slideBody = slideBody & vbCr & "% of Target : " & notes
                     Else
                         slideBody = slideBody & vbCr & "Variance : " & notes
