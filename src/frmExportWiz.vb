@@ -166,21 +166,21 @@ Public Class frmExportWiz
     End Sub
 
     ''' <summary>
-    ''' The value in E4 of HistoricalData is a 0-based row index, despite its name. Periods sit four
+    ''' The value in E4 of HistoricalData is a 0-based row index. Periods sit four
     ''' rows apart from row index 11, and each label is read from column D. For example, a value of
     ''' 23 gives rows 11, 15, 19 and 23, so four periods with indexes 0 to 3. List index k always
     ''' means historical row 11 + 4k, which Finish relies on.
     ''' </summary>
     Private Sub PopulateComboBoxesOfReport()
 
-        m_WorkbookView1.GetLock() : Dim i, LastColumnIndex As Integer : Dim CurrentReportDate As Integer
+        m_WorkbookView1.GetLock() : Dim i, LastPeriodRow As Integer : Dim CurrentPeriodIndex As Integer
 
         Try
-            LastColumnIndex = m_WorkbookView1.ActiveWorkbook.Worksheets("HistoricalData").Cells(3, 4).Value
+            LastPeriodRow = m_WorkbookView1.ActiveWorkbook.Worksheets("HistoricalData").Cells(3, 4).Value
 
             StartPeriodComboBox.Items.Clear()
 
-            For i = 11 To LastColumnIndex Step 4
+            For i = 11 To LastPeriodRow Step 4
                 StartPeriodComboBox.Items.Add(m_WorkbookView1.ActiveWorkbook.Worksheets("HistoricalData").Cells(i, 3).Text)
             Next
             ' Start defaults to the earliest period.
@@ -188,20 +188,20 @@ Public Class frmExportWiz
 
             EndPeriodComboBox.Items.Clear()
 
-            For i = 11 To LastColumnIndex Step 4
+            For i = 11 To LastPeriodRow Step 4
                 EndPeriodComboBox.Items.Add(m_WorkbookView1.ActiveWorkbook.Worksheets("HistoricalData").Cells(i, 3).Text)
             Next
 
             ' The end selection is derived from the same cell: (value - 12) / 4 is a Double
             ' rounded on assignment to Integer. A value of 11 + 4k gives k - 0.25, which rounds to
             ' k, the period on that row; for example, 23 gives 2.75, which becomes 3.
-            CurrentReportDate = m_WorkbookView1.ActiveWorkbook.Worksheets("HistoricalData").Cells(3, 4).Value
-            CurrentReportDate = (CurrentReportDate - 12) / 4
+            CurrentPeriodIndex = m_WorkbookView1.ActiveWorkbook.Worksheets("HistoricalData").Cells(3, 4).Value
+            CurrentPeriodIndex = (CurrentPeriodIndex - 12) / 4
 
             ' An index of 0 or one outside the list falls back to the last period, so the end list
             ' always gets a selection when it has items.
-            If CurrentReportDate > 0 And CurrentReportDate < EndPeriodComboBox.Items.Count Then
-                EndPeriodComboBox.SelectedIndex = CurrentReportDate
+            If CurrentPeriodIndex > 0 And CurrentPeriodIndex < EndPeriodComboBox.Items.Count Then
+                EndPeriodComboBox.SelectedIndex = CurrentPeriodIndex
             Else
                 EndPeriodComboBox.SelectedIndex = EndPeriodComboBox.Items.Count - 1
             End If

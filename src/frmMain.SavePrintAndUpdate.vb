@@ -297,15 +297,15 @@ Partial Public Class frmMain
     ''' index 1, so page-break marker lines do not print.
     ''' </summary>
     Private Sub RemoveAllPageBreakLines()
-        Dim intCol As Integer
+        Dim intRow As Integer
         WorkSheet2.Unprotect("<sheet-password>")
         ' The loop variable walks the zero-based rows 0 through EndRowOfReport minus 1; a count of
         ' 0 or less does nothing.
-        For intCol = 0 To EndRowOfReport - 1
-            If UCase(WorkSheet2.Cells(intCol, 1).Value) = "PB" Then
-                WorkSheet2.Cells(intCol, 1).EntireRow.Borders(SpreadsheetGear.BordersIndex.EdgeTop).LineStyle = SpreadsheetGear.LineStyle.None
+        For intRow = 0 To EndRowOfReport - 1
+            If UCase(WorkSheet2.Cells(intRow, 1).Value) = "PB" Then
+                WorkSheet2.Cells(intRow, 1).EntireRow.Borders(SpreadsheetGear.BordersIndex.EdgeTop).LineStyle = SpreadsheetGear.LineStyle.None
             End If
-        Next intCol
+        Next intRow
         ' The sheet is protected again with the same password, so it ends protected even if it
         ' started unprotected.
         WorkSheet2.Protect("<sheet-password>")
@@ -316,13 +316,13 @@ Partial Public Class frmMain
     ''' the sheet is left protected.
     ''' </summary>
     Private Sub RestoreAllPageBreakLines()
-        Dim intCol As Integer
+        Dim intRow As Integer
         WorkSheet2.Unprotect("<sheet-password>")
-        For intCol = 0 To EndRowOfReport - 1
-            If UCase(WorkSheet2.Cells(intCol, 1).Value) = "PB" Then
-                WorkSheet2.Cells(intCol, 1).EntireRow.Borders(SpreadsheetGear.BordersIndex.EdgeTop).LineStyle = SpreadsheetGear.LineStyle.Continuous
+        For intRow = 0 To EndRowOfReport - 1
+            If UCase(WorkSheet2.Cells(intRow, 1).Value) = "PB" Then
+                WorkSheet2.Cells(intRow, 1).EntireRow.Borders(SpreadsheetGear.BordersIndex.EdgeTop).LineStyle = SpreadsheetGear.LineStyle.Continuous
             End If
-        Next intCol
+        Next intRow
         WorkSheet2.Protect("<sheet-password>")
     End Sub
 

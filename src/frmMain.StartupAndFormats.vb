@@ -81,15 +81,15 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub InitOutlookBar()
 
-        ' c is a form-level field, not a local, so the Content object stays reachable after this
-        ' method returns.
-        c = CreateTreeControlContent()
-        c.DisplaySize = New Size(220, 0)
-        c.FloatingSize = New Size(220, 600)
-        c.AutoHideSize = New Size(220, 0)
-        c.CaptionBar = True
-        c.CloseButton = False
-        dockingManager.AddContentWithState(c, State.DockLeft)
+        ' resourcesContent is a form-level field, not a local, so the Content object stays
+        ' reachable after this method returns.
+        resourcesContent = CreateResourcesContent()
+        resourcesContent.DisplaySize = New Size(220, 0)
+        resourcesContent.FloatingSize = New Size(220, 600)
+        resourcesContent.AutoHideSize = New Size(220, 0)
+        resourcesContent.CaptionBar = True
+        resourcesContent.CloseButton = False
+        dockingManager.AddContentWithState(resourcesContent, State.DockLeft)
 
         ' Hide all the contents so they are all fixed
         dockingManager.HideAllContents()
@@ -100,7 +100,7 @@ Partial Public Class frmMain
     ''' Wraps OutlookbarPanel in a docking Content captioned "Resources"; it needs dockingManager to
     ''' exist already.
     ''' </summary>
-    Private Function CreateTreeControlContent() As Content
+    Private Function CreateResourcesContent() As Content
         Return dockingManager.Contents.Add(OutlookbarPanel, "Resources")
     End Function
 
@@ -511,36 +511,36 @@ Partial Public Class frmMain
             End With
             GraphsComboBox.SelectedIndex = 0
 
-            Dim lastcol, firstcol, colindex As Integer
+            Dim lastPeriodRow, currentPeriodIndex, periodRow As Integer
             Dim thedate As String
             ' The stored value at row index 3, column 4 bounds the period loop as the last index
             ' to read.
-            lastcol = CType(WorkBook.Worksheets("HistoricalData").Cells(3, 4).Value, Integer)
+            lastPeriodRow = CType(WorkBook.Worksheets("HistoricalData").Cells(3, 4).Value, Integer)
 
             StartPeriodComboBox.Items.Clear()
             ' Periods are read from every fourth row starting at index 11, taking the displayed
             ' text in column 3; with a stored value of 23 the rows are 11, 15, 19 and 23, giving
             ' four periods. A value below 11 adds none, and then setting SelectedIndex to 0
             ' throws.
-            For colindex = 11 To lastcol Step 4
-                thedate = WorkBook.Worksheets("HistoricalData").Cells(colindex, 3).Text
+            For periodRow = 11 To lastPeriodRow Step 4
+                thedate = WorkBook.Worksheets("HistoricalData").Cells(periodRow, 3).Text
                 StartPeriodComboBox.Items.Add(thedate)
-            Next colindex
+            Next periodRow
             StartPeriodComboBox.SelectedIndex = 0
 
             EndPeriodComboBox.Items.Clear()
-            For colindex = 11 To lastcol Step 4
-                thedate = WorkBook.Worksheets("HistoricalData").Cells(colindex, 3).Text
+            For periodRow = 11 To lastPeriodRow Step 4
+                thedate = WorkBook.Worksheets("HistoricalData").Cells(periodRow, 3).Text
                 EndPeriodComboBox.Items.Add(thedate)
-            Next colindex
+            Next periodRow
 
-            firstcol = CType(WorkBook.Worksheets("HistoricalData").Cells(3, 4).Value, Integer)
+            currentPeriodIndex = CType(WorkBook.Worksheets("HistoricalData").Cells(3, 4).Value, Integer)
             ' The division gives a fraction that is rounded when stored in an Integer: 23 gives
             ' 11/4 = 2.75, which rounds to 3, selecting the fourth of four periods. 11 gives
             ' -0.25, which rounds to 0, and that fails the > 0 test, so the last item is used.
-            firstcol = (firstcol - 12) / 4
-            If firstcol > 0 And firstcol < EndPeriodComboBox.Items.Count Then
-                EndPeriodComboBox.SelectedIndex = firstcol
+            currentPeriodIndex = (currentPeriodIndex - 12) / 4
+            If currentPeriodIndex > 0 And currentPeriodIndex < EndPeriodComboBox.Items.Count Then
+                EndPeriodComboBox.SelectedIndex = currentPeriodIndex
             Else
                 EndPeriodComboBox.SelectedIndex = EndPeriodComboBox.Items.Count - 1
             End If

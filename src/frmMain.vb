@@ -199,7 +199,7 @@ Partial Public Class frmMain
     ''' DotNetMagic's DockingManager owns the dockable content windows attached to this form.
     ''' </summary>
     Private dockingManager As Crownwood.DotNetMagic.Docking.DockingManager
-    Private c As Crownwood.DotNetMagic.Docking.Content
+    Private resourcesContent As Crownwood.DotNetMagic.Docking.Content
     Private bk_ForeColorOfTitleBar As System.Drawing.Color
     Private CurOpenOutlookBar As OutlookBar
     ''' <summary>
