@@ -227,7 +227,7 @@ Partial Public Class frmMain
         Try
             dlg.pForm = Me
             dlg.WorkbookView = WorkbookView1
-            dlg.InitTabPageTitle = 4
+            dlg.InitTabPageIndex = 4
 
             dlg.ShowDialog()
         Catch ex As Exception
@@ -621,7 +621,7 @@ Partial Public Class frmMain
         Try
             dlg.pForm = Me
             dlg.WorkbookView = WorkbookView1
-            dlg.InitTabPageTitle = 0
+            dlg.InitTabPageIndex = 0
 
             dlg.ShowDialog()
         Catch ex As Exception

@@ -32,7 +32,7 @@ Partial Public Class frmMain
             With frm
                 .pForm = Me
                 .WorkbookView = WorkbookView1
-                .InitTabPageTitle = 3
+                .InitTabPageIndex = 3
                 .ShowDialog()
             End With
         Catch ex As Exception

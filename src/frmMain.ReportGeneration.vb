@@ -621,7 +621,7 @@ Partial Public Class frmMain
             ' The dialog is given this form and WorkbookView1 and opens on tab page 1. Any
             ' exception is shown with the handler's name as the caption instead of being rethrown.
             AForm.WorkbookView = WorkbookView1
-            AForm.InitTabPageTitle = 1
+            AForm.InitTabPageIndex = 1
             AForm.ShowDialog()
         Catch Excp As Exception
             MessageBox.Show(Excp.Message, "Error in HeadingsToolStripMenuItem_Click", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
@@ -638,7 +638,7 @@ Partial Public Class frmMain
             AForm.pForm = Me
             AForm.WorkbookView = WorkbookView1
             ' Same dialog and error handling, opened on tab page 2.
-            AForm.InitTabPageTitle = 2
+            AForm.InitTabPageIndex = 2
             AForm.ShowDialog()
         Catch Excp As Exception
             MessageBox.Show(Excp.Message, "Error in FYHDTermToolStripMenuItem_Click", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)

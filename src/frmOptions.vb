@@ -79,7 +79,7 @@ Public Class frmOptions
     ''' Weight, Colour Scale. For example, 3 opens Score Weight. Setting it replaces the
     ''' SelectedIndex the layout gives.
     ''' </summary>
-    Public WriteOnly Property InitTabPageTitle() As Integer
+    Public WriteOnly Property InitTabPageIndex() As Integer
         Set(ByVal value As Integer)
             TabControl1.SelectedTab = TabControl1.TabPages.Item(value)
         End Set
@@ -91,7 +91,7 @@ Public Class frmOptions
     ''' checkbox change fills them. Any exception is shown in a message box, and the form still
     ''' opens with whatever was loaded.
     ''' </summary>
-    Private Sub frmTools_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmOptions_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         m_WorkbookView.GetLock()
         Try
             Me.Text = "Options"
@@ -365,7 +365,7 @@ Public Class frmOptions
         End Try
     End Sub
     ''' <summary>
-    ''' Joins the two Setup cell values as strYear, a hyphen and strMonth, then hands the string to
+    ''' Joins the two Setup cell values as strMonth, a hyphen and strYear, then hands the string to
     ''' AlterDateString. On any failure the message is shown and CurFYStartDate keeps its previous
     ''' value.
     ''' </summary>
@@ -376,12 +376,12 @@ Public Class frmOptions
             Dim strYear As String
 
             With m_WorkbookView.ActiveWorkbook.Worksheets("Setup")
-                strMonth = (.Cells(41, 6).Value).ToString
-                strYear = (.Cells(38, 7).Value).ToString
+                strYear = (.Cells(41, 6).Value).ToString
+                strMonth = (.Cells(38, 7).Value).ToString
             End With
 
 
-            Me.CurFYStartDate = AlterDateString(strYear & "-" & strMonth)
+            Me.CurFYStartDate = AlterDateString(strMonth & "-" & strYear)
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error in GetCurFYDate", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
@@ -399,12 +399,12 @@ Public Class frmOptions
             Dim strYear As String
 
             With m_WorkbookView.ActiveWorkbook.Worksheets("Setup")
-                strMonth = (.Cells(5, 23).Value).ToString
-                strYear = (.Cells(7, 23).Value).ToString
+                strYear = (.Cells(5, 23).Value).ToString
+                strMonth = (.Cells(7, 23).Value).ToString
             End With
 
 
-            Me.CurHDStartDate = AlterDateString(strYear & "-" & strMonth)
+            Me.CurHDStartDate = AlterDateString(strMonth & "-" & strYear)
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error in GetCurHDDate", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
@@ -677,7 +677,7 @@ Public Class frmOptions
                 End If
 
                 Dim iValue As Integer
-                Dim KPI_No As Integer
+                Dim KPIRow As Integer
 
                 For i = 0 To ScrWPanel.Controls.Count - 1
                     ctrl = ScrWPanel.Controls.Item(i)
@@ -690,12 +690,12 @@ Public Class frmOptions
                         End If
                         ' Recovers the sheet row from the tag. "TextBox12" gives 3 + 12 = 15, and
                         ' the weight goes into column 38 of that row.
-                        KPI_No = 3 + CInt(strCtrlTag.Substring(7, strCtrlTag.Length - 7))
+                        KPIRow = 3 + CInt(strCtrlTag.Substring(7, strCtrlTag.Length - 7))
 
                         ' An empty weight box is saved as 0, which drops that KPI from the total
                         ' score.
-                        If m_WorkbookView.ActiveWorkbook.Worksheets("ScorecardCurrent").Cells(KPI_No, 38).Value <> iValue Then
-                            m_WorkbookView.ActiveWorkbook.Worksheets("ScorecardCurrent").Cells(KPI_No, 38).Value = iValue
+                        If m_WorkbookView.ActiveWorkbook.Worksheets("ScorecardCurrent").Cells(KPIRow, 38).Value <> iValue Then
+                            m_WorkbookView.ActiveWorkbook.Worksheets("ScorecardCurrent").Cells(KPIRow, 38).Value = iValue
                             IsScoreCardModified = True
                         End If
                     End If
