@@ -27,7 +27,7 @@ Module Module1
         Public CoachMode As String
         Public Coachpath As String
         Public Map As String
-        Public Extenstion As String
+        Public Extension As String
         Public TemplateExt As String
         Public Node As String
         Public Link As String

@@ -180,7 +180,7 @@ Partial Public Class frmMain
         Dim XAxisValue As String = String.Empty
         Dim YAxisValue As String = String.Empty
         Dim YMultiplier As Integer
-        Dim yaxiscell As Integer
+        Dim iRow As Integer
 
         ' The view lock is held for all the cell reads; the Finally block releases it even when an
         ' error is caught.
@@ -196,12 +196,12 @@ Partial Public Class frmMain
                         Chart.Series("Series1").Points.Clear()
                         ' Chart5 reads row indexes 65 down to 46, so its 20 points appear in
                         ' reverse order to the rows; X comes from column index 14 and Y from 15.
-                        For yaxiscell = 65 To 46 Step -1
+                        For iRow = 65 To 46 Step -1
                             ' Option Strict Off lets the cell value be assigned to a String, so a
                             ' number becomes its text and an empty cell becomes Nothing, which the
                             ' IsNullOrEmpty checks catch.
-                            XAxisValue = workbook.Worksheets("ScorecardCurrent").Cells(yaxiscell, 14).Value
-                            YAxisValue = workbook.Worksheets("ScorecardCurrent").Cells(yaxiscell, 15).Value
+                            XAxisValue = workbook.Worksheets("ScorecardCurrent").Cells(iRow, 14).Value
+                            YAxisValue = workbook.Worksheets("ScorecardCurrent").Cells(iRow, 15).Value
 
                             ' Only Chart5 and Chart6 replace an empty X label with a single space;
                             ' the other charts pass the label through as read.
@@ -223,9 +223,9 @@ Partial Public Class frmMain
                         Chart.Series("Series1").Points.Clear()
                         ' Chart6 reads the same row indexes as Chart5 but in ascending order, with
                         ' X from column index 10 and Y from 11.
-                        For yaxiscell = 46 To 65
-                            XAxisValue = workbook.Worksheets("ScorecardCurrent").Cells(yaxiscell, 10).Value
-                            YAxisValue = workbook.Worksheets("ScorecardCurrent").Cells(yaxiscell, 11).Value
+                        For iRow = 46 To 65
+                            XAxisValue = workbook.Worksheets("ScorecardCurrent").Cells(iRow, 10).Value
+                            YAxisValue = workbook.Worksheets("ScorecardCurrent").Cells(iRow, 11).Value
 
                             If String.IsNullOrEmpty(XAxisValue) Then XAxisValue = " "
                             If String.IsNullOrEmpty(YAxisValue) Then
@@ -261,9 +261,9 @@ Partial Public Class frmMain
                         Chart.Series("Series1").Points.Clear()
                         ' Twelve points from row indexes 4 to 15, X from column index 8 and Y from
                         ' 9, scaled by the multiplier chosen above.
-                        For yaxiscell = 4 To 15
-                            XAxisValue = workbook.Worksheets("ScorecardCurrent").Cells(yaxiscell, 8).Value
-                            YAxisValue = workbook.Worksheets("ScorecardCurrent").Cells(yaxiscell, 9).Value
+                        For iRow = 4 To 15
+                            XAxisValue = workbook.Worksheets("ScorecardCurrent").Cells(iRow, 8).Value
+                            YAxisValue = workbook.Worksheets("ScorecardCurrent").Cells(iRow, 9).Value
 
                             If String.IsNullOrEmpty(YAxisValue) Then
                                 Chart.Series("Series1").Points.AddXY(XAxisValue, 0)
@@ -293,9 +293,9 @@ Partial Public Class frmMain
                         End If
 
                         Chart.Series("Series1").Points.Clear()
-                        For yaxiscell = 4 To 15
-                            XAxisValue = workbook.Worksheets("ScorecardCurrent").Cells(yaxiscell, 11).Value
-                            YAxisValue = workbook.Worksheets("ScorecardCurrent").Cells(yaxiscell, 12).Value
+                        For iRow = 4 To 15
+                            XAxisValue = workbook.Worksheets("ScorecardCurrent").Cells(iRow, 11).Value
+                            YAxisValue = workbook.Worksheets("ScorecardCurrent").Cells(iRow, 12).Value
 
                             If String.IsNullOrEmpty(YAxisValue) Then
                                 Chart.Series("Series1").Points.AddXY(XAxisValue, 0)
@@ -325,9 +325,9 @@ Partial Public Class frmMain
                         End If
 
                         Chart.Series("Series1").Points.Clear()
-                        For yaxiscell = 4 To 15
-                            XAxisValue = workbook.Worksheets("ScorecardCurrent").Cells(yaxiscell, 14).Value
-                            YAxisValue = workbook.Worksheets("ScorecardCurrent").Cells(yaxiscell, 15).Value
+                        For iRow = 4 To 15
+                            XAxisValue = workbook.Worksheets("ScorecardCurrent").Cells(iRow, 14).Value
+                            YAxisValue = workbook.Worksheets("ScorecardCurrent").Cells(iRow, 15).Value
 
                             If String.IsNullOrEmpty(YAxisValue) Then
                                 Chart.Series("Series1").Points.AddXY(XAxisValue, 0)
