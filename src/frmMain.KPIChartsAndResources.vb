@@ -78,7 +78,7 @@ Partial Public Class frmMain
         Dim CurValue_InString As String
         Dim CurValue As Double
         Dim CurTitle As String
-        Dim MSChart As Dundas.Charting.WinControl.Chart
+        Dim KPIChart As Dundas.Charting.WinControl.Chart
         Dim MemoryPtr As System.IO.MemoryStream
         Dim objGroupWindowInfo As IWorksheetWindowInfo
         Dim CurPeriod As Integer
@@ -183,17 +183,17 @@ Partial Public Class frmMain
             ' must therefore be contiguous, because a blank header hides every KPI to its right.
             While True
 
-                MSChart = CreateKPIChart()
+                KPIChart = CreateKPIChart()
 
                 If workbook.Worksheets("HistoricalData").Cells.Item(10, 4 + CurCol).Value Is Nothing Then
-                    MSChart.Dispose()
+                    KPIChart.Dispose()
                     Exit While
                 End If
 
                 CurKPI = Trim(workbook.Worksheets("HistoricalData").Cells.Item(10, 4 + CurCol).Value.ToString())
 
                 If String.IsNullOrEmpty(CurKPI) Then
-                    MSChart.Dispose()
+                    KPIChart.Dispose()
                     Exit While
                 End If
 
@@ -204,13 +204,13 @@ Partial Public Class frmMain
                 Format = GetFormat2(CurCol)
 
                 If Format.Contains("$") Then
-                    MSChart.ChartAreas("Default").AxisY.LabelStyle.Format = "C0"
+                    KPIChart.ChartAreas("Default").AxisY.LabelStyle.Format = "C0"
                     ValueMultiplier = 1
                 ElseIf Format.Contains("%") Then
-                    MSChart.ChartAreas("Default").AxisY.LabelStyle.Format = "P0"
+                    KPIChart.ChartAreas("Default").AxisY.LabelStyle.Format = "P0"
                     ValueMultiplier = 1
                 Else
-                    MSChart.ChartAreas("Default").AxisY.LabelStyle.Format = ""
+                    KPIChart.ChartAreas("Default").AxisY.LabelStyle.Format = ""
                     ValueMultiplier = 1
                 End If
 
@@ -218,18 +218,18 @@ Partial Public Class frmMain
                 ' only Series2, and 2 and 3 fill both. A series that is not cleared here keeps
                 ' whatever points CreateKPIChart gave it.
                 If ShowKPIChartsModeToolStripComboBox.SelectedIndex = 0 Then
-                    MSChart.Series.Item("Series1").Points.Clear()
+                    KPIChart.Series.Item("Series1").Points.Clear()
                 ElseIf ShowKPIChartsModeToolStripComboBox.SelectedIndex = 1 Then
-                    MSChart.Series.Item("Series2").Points.Clear()
+                    KPIChart.Series.Item("Series2").Points.Clear()
                 ElseIf ShowKPIChartsModeToolStripComboBox.SelectedIndex = 2 Then
-                    MSChart.Series.Item("Series1").Points.Clear()
-                    MSChart.Series.Item("Series2").Points.Clear()
+                    KPIChart.Series.Item("Series1").Points.Clear()
+                    KPIChart.Series.Item("Series2").Points.Clear()
                 ElseIf ShowKPIChartsModeToolStripComboBox.SelectedIndex = 3 Then
-                    MSChart.Series.Item("Series1").Points.Clear()
-                    MSChart.Series.Item("Series2").Points.Clear()
+                    KPIChart.Series.Item("Series1").Points.Clear()
+                    KPIChart.Series.Item("Series2").Points.Clear()
                 End If
 
-                MSChart.Titles.Item("Title1").Text = CurKPI
+                KPIChart.Titles.Item("Title1").Text = CurKPI
 
                 ' Each historical period takes four sheet rows, starting at row 11. The label is
                 ' in column C, the first value is on the period's own row and the second value is
@@ -251,7 +251,7 @@ Partial Public Class frmMain
                         Else
                             CurValue = 0
                         End If
-                        MSChart.Series.Item("Series1").Points.AddXY(CurTitle, CurValue * ValueMultiplier)
+                        KPIChart.Series.Item("Series1").Points.AddXY(CurTitle, CurValue * ValueMultiplier)
                     ElseIf ShowKPIChartsModeToolStripComboBox.SelectedIndex = 1 Then
                         ' Mode 1 reads only the second row of each period, into Series2.
                         CurValue_InString = workbook.Worksheets("HistoricalData").Cells(12 + CurPeriod * 4, 4 + CurCol).Value
@@ -262,7 +262,7 @@ Partial Public Class frmMain
                         Else
                             CurValue = 0
                         End If
-                        MSChart.Series.Item("Series2").Points.AddXY(CurTitle, CurValue * ValueMultiplier)
+                        KPIChart.Series.Item("Series2").Points.AddXY(CurTitle, CurValue * ValueMultiplier)
                     ElseIf ShowKPIChartsModeToolStripComboBox.SelectedIndex = 2 Then
                         ' Mode 2 plots both rows of the same period side by side.
                         CurValue_InString = workbook.Worksheets("HistoricalData").Cells(11 + CurPeriod * 4, 4 + CurCol).Value
@@ -273,7 +273,7 @@ Partial Public Class frmMain
                         Else
                             CurValue = 0
                         End If
-                        MSChart.Series.Item("Series1").Points.AddXY(CurTitle, CurValue * ValueMultiplier)
+                        KPIChart.Series.Item("Series1").Points.AddXY(CurTitle, CurValue * ValueMultiplier)
 
                         CurValue_InString = workbook.Worksheets("HistoricalData").Cells(12 + CurPeriod * 4, 4 + CurCol).Value
                         If String.IsNullOrEmpty(CurValue_InString) Then
@@ -283,7 +283,7 @@ Partial Public Class frmMain
                         Else
                             CurValue = 0
                         End If
-                        MSChart.Series.Item("Series2").Points.AddXY(CurTitle, CurValue * ValueMultiplier)
+                        KPIChart.Series.Item("Series2").Points.AddXY(CurTitle, CurValue * ValueMultiplier)
 
                     ElseIf ShowKPIChartsModeToolStripComboBox.SelectedIndex = 3 Then
                         ' Mode 3 plots the period's first-row value against the same KPI's
@@ -296,7 +296,7 @@ Partial Public Class frmMain
                         Else
                             CurValue = 0
                         End If
-                        MSChart.Series.Item("Series1").Points.AddXY(CurTitle, CurValue * ValueMultiplier)
+                        KPIChart.Series.Item("Series1").Points.AddXY(CurTitle, CurValue * ValueMultiplier)
 
                         ' Going back 48 rows is 12 periods of four rows each. For offsets 0 to 11
                         ' this lands above row 11, the first data row, so those periods plot 0.
@@ -315,7 +315,7 @@ Partial Public Class frmMain
                         Else
                             CurValue = 0
                         End If
-                        MSChart.Series.Item("Series2").Points.AddXY(CurTitle, CurValue * ValueMultiplier)
+                        KPIChart.Series.Item("Series2").Points.AddXY(CurTitle, CurValue * ValueMultiplier)
 
                     End If
 
@@ -325,19 +325,19 @@ Partial Public Class frmMain
                 ' The chart is rendered to a bitmap in memory, and those bytes become the picture
                 ' inserted into the sheet below.
                 MemoryPtr = New System.IO.MemoryStream
-                MSChart.SaveAsImage(MemoryPtr, ChartImageFormat.Bmp)
+                KPIChart.SaveAsImage(MemoryPtr, ChartImageFormat.Bmp)
 
                 objGroupWindowInfo = WorkbookView4.ActiveWorkbook.ActiveWorksheet.WindowInfo
 
                 ' The live chart goes into WorkbookView4's control collection on top of the sheet,
                 ' while the hidden picture keeps an image of it inside the workbook.
-                WorkbookView4.Controls.Add(MSChart)
-                ArrKPIChart.Add(MSChart)
+                WorkbookView4.Controls.Add(KPIChart)
+                ArrKPIChart.Add(KPIChart)
 
                 ' Charts are placed two per row, 330 px apart horizontally and 250 px apart
                 ' vertically. Example: for the third KPI (CurCol 3), (3-1) Mod 2 is 0 and
                 ' Floor(2/2) is 1, so the chart sits at (50, 270).
-                MSChart.Location = New System.Drawing.Point(CurShapeOrigin_X + 330 * ((CurCol - 1) Mod 2), CurShapeOrigin_Y + 250 * Math.Floor((CurCol - 1) / 2))
+                KPIChart.Location = New System.Drawing.Point(CurShapeOrigin_X + 330 * ((CurCol - 1) Mod 2), CurShapeOrigin_Y + 250 * Math.Floor((CurCol - 1) / 2))
 
                 ArrKPIChartOrigin_X.Add(CurShapeOrigin_X + 330 * ((CurCol - 1) Mod 2))
                 ArrKPIChartOrigin_Y.Add(CurShapeOrigin_Y + 250 * Math.Floor((CurCol - 1) / 2))
